@@ -1,0 +1,6 @@
+''' <summary>
+''' Controls and layout are declared in the designer part.
+''' </summary>
+Public Class frmNuevoArbol
+
+End Class
