@@ -253,14 +253,14 @@ Public Class XML
         ListaDeNodos = XML.SelectNodes("/doc/Procesos/Controlar/Proceso")
         Procesos = New Collection
         For Each nodo As XmlNode In ListaDeNodos
-            Dim Proceso As New Proceso(nodo.Attributes.Item("Ubicacion").Value)
-            Proceso.Nombre = nodo.Attributes.Item("Nombre").Value
+            Dim Proceso As New Proceso(nodo.Attributes("Ubicacion").Value)
+            Proceso.Nombre = nodo.Attributes("Nombre").Value
             If nodo.ChildNodes IsNot Nothing Then
                 For Each nodo2 As XmlNode In nodo.ChildNodes
                     Dim CondicionEjecucion As New CondicionEjecucion
-                    CondicionEjecucion.Proceso = New Proceso(nodo2.Attributes.Item("Ubicacion").Value)
-                    CondicionEjecucion.Proceso.Nombre = nodo2.Attributes.Item("Nombre").Value
-                    CondicionEjecucion.Control = nodo2.Attributes.Item("Control").Value
+                    CondicionEjecucion.Proceso = New Proceso(nodo2.Attributes("Ubicacion").Value)
+                    CondicionEjecucion.Proceso.Nombre = nodo2.Attributes("Nombre").Value
+                    CondicionEjecucion.Control = nodo2.Attributes("Control").Value
                     ' The collection is created only on the first condition. A process without
                     ' conditions keeps Nothing, which EjecutarProceso checks.
                     If Proceso.CondicionesEjecucion Is Nothing Then
@@ -352,7 +352,7 @@ Public Class XML
         ' If Path is not listed, the file is saved unchanged.
         Nodo = XML.SelectSingleNode("/doc/Procesos/Controlar/Proceso[@Ubicacion=""" & Path & """]")
         If Not (Nodo Is Nothing) Then
-            Nodo.Attributes.Item("Ubicacion").Value = NuevoPath
+            Nodo.Attributes("Ubicacion").Value = NuevoPath
         End If
         XML.Save(RutaXML)
         Sistema.getInstancia.IniciarServicio()
@@ -369,10 +369,10 @@ Public Class XML
         Nodo = XML.SelectSingleNode("/doc/Procesos/Controlar/Proceso[@Ubicacion=""" & Path & """]")
         For Each nodohijo As XmlNode In Nodo.ChildNodes
             Dim CondicionEjecucion As New CondicionEjecucion
-            Dim Proceso As New Proceso(nodohijo.Attributes.Item("Ubicacion").Value)
-            Proceso.Nombre = nodohijo.Attributes.Item("Nombre").Value
+            Dim Proceso As New Proceso(nodohijo.Attributes("Ubicacion").Value)
+            Proceso.Nombre = nodohijo.Attributes("Nombre").Value
             CondicionEjecucion.Proceso = Proceso
-            CondicionEjecucion.Control = nodohijo.Attributes.Item("Control").Value
+            CondicionEjecucion.Control = nodohijo.Attributes("Control").Value
             Condiciones.Add(CondicionEjecucion)
         Next
         Return Condiciones
@@ -437,7 +437,7 @@ Public Class XML
             Nodo = XML.SelectSingleNode("/doc/Procesos/Controlar/Proceso[@Ubicacion=""" & Path & """]")
             If Not (Nodo Is Nothing) Then
                 For Each nodohijo As XmlNode In Nodo.ChildNodes
-                    If nodohijo.Attributes.Item("Ubicacion").Value = PathCondicion Then
+                    If nodohijo.Attributes("Ubicacion").Value = PathCondicion Then
                         Nodo.RemoveChild(nodohijo)
                     End If
                 Next
@@ -463,10 +463,10 @@ Public Class XML
         ' changes, but the file is still saved and the service is started again.
         Dim Node As XmlNode = NodoEjecutar.ChildNodes.Item(0)
         If Not (Node Is Nothing) Then
-            Node.Attributes.Item("Nombre").Value = Usuario.Nombre
+            Node.Attributes("Nombre").Value = Usuario.Nombre
             ' The password is written as AES_Encrypt output and never as plain text.
-            Node.Attributes.Item("Contraseña").Value = Criptografia.AES_Encrypt(Usuario.Contraseña, "CLAVE_CIFRADO_PLACEHOLDER")
-            Node.Attributes.Item("Dominio").Value = Usuario.Dominio
+            Node.Attributes("Contraseña").Value = Criptografia.AES_Encrypt(Usuario.Contraseña, "CLAVE_CIFRADO_PLACEHOLDER")
+            Node.Attributes("Dominio").Value = Usuario.Dominio
         End If
         XML.Save(RutaXML)
         Sistema.getInstancia.IniciarServicio()
@@ -487,9 +487,9 @@ Public Class XML
         ListaInstalados = XML.SelectSingleNode("/doc/Permiso")
         UsuarioAdministrador = New Usuario
         Dim Node As XmlNode = ListaInstalados.ChildNodes.Item(0)
-        UsuarioAdministrador.Nombre = Node.Attributes.Item("Nombre").Value
-        UsuarioAdministrador.Contraseña = Node.Attributes.Item("Contraseña").Value
-        UsuarioAdministrador.Dominio = Node.Attributes.Item("Dominio").Value
+        UsuarioAdministrador.Nombre = Node.Attributes("Nombre").Value
+        UsuarioAdministrador.Contraseña = Node.Attributes("Contraseña").Value
+        UsuarioAdministrador.Dominio = Node.Attributes("Dominio").Value
         Return UsuarioAdministrador
     End Function
 End Class

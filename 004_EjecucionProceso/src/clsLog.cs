@@ -52,7 +52,7 @@ namespace EjecucionProceso
         /// </summary>
         public void Escribir(string Linea)
         {
-            Microsoft.VisualBasic.MyServices.ClockProxy Clock = My.MyProject.Computer.Clock;
+            Microsoft.VisualBasic.Devices.Clock Clock = My.MyProject.Computer.Clock;
             // The file is named by the local day-month-year without zero padding, for example
             // 5-3-2024.txt, so each day gets its own file. Ruta must not end with a backslash.
             Writer = new StreamWriter(Ruta + @"\" + Conversions.ToString(Clock.LocalTime.Day) + "-" + Conversions.ToString(Clock.LocalTime.Month) + "-" + Conversions.ToString(Clock.LocalTime.Year) + ".txt", true);

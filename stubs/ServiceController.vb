@@ -1,0 +1,75 @@
+' Stand-in for the Windows Service Control Manager, compiled in only where the OS is not Windows,
+' where every call of System.ServiceProcess.ServiceController throws. It drives services that
+' mono-service runs: the service named N is N.exe in the folder of the program that asks, with the
+' lock file /tmp/N.lock that holds its pid. A name with no N.exe there is not installed.
+Imports System.ServiceProcess
+
+Public Class ServiceController
+    Public Property ServiceName As String
+    Public Property MachineName As String
+
+    Private ReadOnly Property Programa As String
+        Get
+            Dim Ruta As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, ServiceName & ".exe")
+            If Not IO.File.Exists(Ruta) Then Throw New InvalidOperationException("El servicio " & ServiceName & " no esta instalado")
+            Return Ruta
+        End Get
+    End Property
+
+    Private ReadOnly Property Bloqueo As String
+        Get
+            Return "/tmp/" & ServiceName & ".lock"
+        End Get
+    End Property
+
+    Private ReadOnly Property MarcaPausa As String
+        Get
+            Return "/tmp/" & ServiceName & ".paused"
+        End Get
+    End Property
+
+    Private Function Pid() As String
+        Dim Texto As String = Programa
+        If Not IO.File.Exists(Bloqueo) Then Return ""
+        Texto = IO.File.ReadAllText(Bloqueo).Trim()
+        If Texto = "" OrElse Not IO.Directory.Exists("/proc/" & Texto) Then Return ""
+        Return Texto
+    End Function
+
+    Public Sub Refresh()
+    End Sub
+
+    Public ReadOnly Property Status As ServiceControllerStatus
+        Get
+            If Pid() = "" Then Return ServiceControllerStatus.Stopped
+            If IO.File.Exists(MarcaPausa) Then Return ServiceControllerStatus.Paused
+            Return ServiceControllerStatus.Running
+        End Get
+    End Property
+
+    Public Sub Start()
+        IO.File.Delete(MarcaPausa)
+        Process.Start("mono-service", "-l:" & Bloqueo & " -n:" & ServiceName & " """ & Programa & """").WaitForExit()
+    End Sub
+
+    Public Sub [Stop]()
+        Senal("TERM")
+        IO.File.Delete(MarcaPausa)
+    End Sub
+
+    Public Sub Pause()
+        Senal("USR1")
+        IO.File.WriteAllText(MarcaPausa, "")
+    End Sub
+
+    Public Sub [Continue]()
+        Senal("USR2")
+        IO.File.Delete(MarcaPausa)
+    End Sub
+
+    Private Sub Senal(ByVal Nombre As String)
+        Dim Proceso As String = Pid()
+        If Proceso = "" Then Throw New InvalidOperationException("El servicio " & ServiceName & " no se esta ejecutando")
+        Process.Start("kill", "-" & Nombre & " " & Proceso).WaitForExit()
+    End Sub
+End Class
