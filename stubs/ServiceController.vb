@@ -49,7 +49,11 @@ Public Class ServiceController
 
     Public Sub Start()
         IO.File.Delete(MarcaPausa)
-        Process.Start("mono-service", "-l:" & Bloqueo & " -n:" & ServiceName & " """ & Programa & """").WaitForExit()
+        ' A service has no desktop, so it does not inherit the asking program's X display.
+        Dim Inicio As New ProcessStartInfo("mono-service", "-l:" & Bloqueo & " -n:" & ServiceName & " """ & Programa & """")
+        Inicio.UseShellExecute = False
+        Inicio.EnvironmentVariables.Remove("DISPLAY")
+        Process.Start(Inicio).WaitForExit()
     End Sub
 
     Public Sub [Stop]()
