@@ -21,6 +21,12 @@ Public Class frmCondicionesEjecucion
     End Sub
 
     Private Sub ModificarCondicion()
+        If dtagridCondiciones.SelectedRows.Count = 0 Then Exit Sub
+        ' The add dialog opens filled with the selected condition, and accepting replaces it.
+        AgregarCondicion()
+        My.Forms.frmNuevo.CondicionAnterior = CStr(dtagridCondiciones.SelectedRows.Item(0).Cells(2).Value)
+        My.Forms.frmNuevo.txtPath.Text = My.Forms.frmNuevo.CondicionAnterior
+        My.Forms.frmNuevo.rdioVerificar.Checked = (CStr(dtagridCondiciones.SelectedRows.Item(0).Cells(1).Value) = "Verificar")
     End Sub
 
     Private Sub EliminarCondicion()

@@ -37,7 +37,7 @@ Public Class frmControlCarpetas
             Case Keys.F6
                 If dtagridCarpetas.SelectedCells.Count > 0 Then
                     frmModificar.Tipo = "Carpetas"
-                    frmModificar.Collection = Sistema.getInstancia.ObtenerCarpetasControlar
+                    frmModificar.Collection = LeerCarpetasAControlar()
                     frmModificar.Grilla = dtagridCarpetas
                     frmModificar.Show()
                 End If
@@ -80,7 +80,7 @@ Public Class frmControlCarpetas
     Private Sub pictModificar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pictModificar.Click
         If dtagridCarpetas.SelectedCells.Count > 0 Then
             frmModificar.Tipo = "Carpetas"
-            frmModificar.Collection = Sistema.getInstancia.ObtenerCarpetasControlar
+            frmModificar.Collection = LeerCarpetasAControlar()
             frmModificar.Grilla = dtagridCarpetas
             frmModificar.Show()
         End If

@@ -52,9 +52,10 @@ Public Class frmModificar
         FSO = My.Computer.FileSystem
         If FSO.FileExists(txtPath.Text) Or FSO.DirectoryExists(txtPath.Text) Then
             Dim strPath As String
-            ' The old path is the Tag of Grilla's first selected cell, so Grilla must have a
-            ' selection when the button is pressed.
+            ' The old path is the Tag of Grilla's first selected cell for folders and of the selected
+            ' row otherwise, so Grilla must have a selection when the button is pressed.
             strPath = Grilla.SelectedCells(0).Tag
+            If Tipo <> "Carpetas" Then strPath = Grilla.SelectedRows(0).Tag
             If Tipo = "Instalados" Then
                 ModificarProcesoInstaladoRegistry(strPath, txtPath.Text)
             ElseIf Tipo = "Carpetas" Then
@@ -62,7 +63,8 @@ Public Class frmModificar
                 Grilla.SelectedCells(0).Tag = txtPath.Text
                 ActualizarGrillaCarpetas()
             Else
-                ModificarProcesoAControlarRegistry(strPath, txtPath.Text)
+                Sistema.getInstancia.Configuracion.XML.ModificarProcesoXML(strPath, txtPath.Text)
+                ActualizarGrillaProcesosControlar()
             End If
             Dim i As Integer
             ' VB Collection indexes start at 1. Every item holding the old path is updated,

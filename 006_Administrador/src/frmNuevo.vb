@@ -1,5 +1,9 @@
 Public Class frmNuevo
     Private c_Tipo As String
+    ''' <summary>
+    ''' Path of the run condition that Agregar replaces; empty when it adds a new one.
+    ''' </summary>
+    Public CondicionAnterior As String
 #Region "Propiedades"
     ''' <summary>
     ''' Must be set before the form is shown, because Load, the button and the combo selection all
@@ -24,6 +28,7 @@ Public Class frmNuevo
         ' An empty path skips every action, but the dialog still closes.
         If Not txtPath.Text = "" Then
             If Tipo = "Instalados" Then
+                AgregarProcesoInstaladoRegistry(txtPath.Text)
                 ActualizarGrillaSistemas()
             ElseIf Tipo = "Carpeta" Then
                 frmAcciones.Carpeta = txtPath.Text
@@ -41,6 +46,7 @@ Public Class frmNuevo
                 End If
                 ' The condition is tied to whatever route is currently shown in the lblRuta label
                 ' on the frmCondicionesEjecucion form, not to anything chosen in this dialog.
+                If CondicionAnterior <> "" Then Sistema.getInstancia.BorrarCondicionEjecucion(frmCondicionesEjecucion.lblRuta.Text, CondicionAnterior)
                 Sistema.getInstancia.AgregarCondicionEjecucion(frmCondicionesEjecucion.lblRuta.Text, txtPath.Text, c_tipoc)
                 ActualizarGrillaCondicionesEjecucion()
             End If
@@ -98,7 +104,7 @@ Public Class frmNuevo
         If Tipo = "Carpeta" Then
             Me.Text = "Nueva Carpeta"
             Me.cboSistemas.Items.Clear()
-            For Each proc As Proceso In Sistema.getInstancia().ObtenerProcesosInstalados()
+            For Each proc As Proceso In LeerProcesosInstaladosRegistry()
                 With My.Computer.FileSystem
                     cboSistemas.Items.Add(proc.Nombre)
                 End With
@@ -148,7 +154,7 @@ Public Class frmNuevo
 
         ElseIf Tipo = "Carpeta" Then
             Dim lEnc As Boolean = False
-            For Each proc As Proceso In Sistema.getInstancia().ObtenerProcesosInstalados()
+            For Each proc As Proceso In LeerProcesosInstaladosRegistry()
                 If proc.Nombre = cboSistemas.SelectedItem Then
                     ' Strips the file name from the path and leaves the folder with its trailing
                     ' separator, e.g. "C:\Prog\app.exe" becomes "C:\Prog\".
@@ -166,7 +172,7 @@ Public Class frmNuevo
                 Next
             End If
         Else
-            For Each proc As Proceso In Sistema.getInstancia().ObtenerProcesosInstalados()
+            For Each proc As Proceso In LeerProcesosInstaladosRegistry()
                 If proc.Nombre = cboSistemas.SelectedItem Then
                     txtPath.Text = proc.Path
                 End If

@@ -28,11 +28,12 @@ Public Class frmNuevosProcesos
         For i = 0 To dtagridProcesos.Rows.Count - 1
             ' Cells(1) is clmAgregar, the second column in the designer.
             If dtagridProcesos.Rows(i).Cells(1).Value = True Then
-                Call modAdministracionProcesosRegistry.AgregarProcesoAControlarRegistry(dtagridProcesos.Rows(i).Tag)
+                Sistema.getInstancia.AgregarProcesoControlar(dtagridProcesos.Rows(i).Tag)
             End If
         Next
+        ActualizarGrillaProcesosControlar()
 
-        ' Rebuilds from the registry so the rows reflect the new monitored set.
+        ' Rebuilds the list so the rows reflect the new monitored set.
         LlenarGrillaProcesos()
 
     End Sub

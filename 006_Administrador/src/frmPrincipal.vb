@@ -24,6 +24,7 @@ Public Class frmPrincipal
 
             Dim ServicioT As Servicio = New Servicio("AlphaMonitor", "")
             Dim EstadoServicioT As String = ServicioT.Estado
+            EstadoServicio = EstadoServicioT
 
             ' Each state hides the buttons that make no sense from it: Iniciado hides Play,
             ' Pausado hides Pause, Detenido hides Stop and Pause. Any other string leaves all
@@ -94,7 +95,7 @@ Public Class frmPrincipal
 
                         If MBox = MsgBoxResult.Yes Then
 
-                            Sistema.getInstancia.BorrarProcesoControlar(dtaGridExe.SelectedRows(0).Cells(1).Value)
+                            Sistema.getInstancia.BorrarProcesoControlar(dtaGridExe.SelectedRows(0).Tag)
                             ActualizarGrillaProcesosControlar()
                             ' With no rows left CellEnter cannot fire again, so the status
                             ' indicator is hidden here instead of showing a stale process.
@@ -110,9 +111,9 @@ Public Class frmPrincipal
                 End If
 
             Case Keys.Insert
-                frmNuevo.Show()
+                PictAgregar_Click(sender, e)
             Case Keys.F6
-                frmModificar.Show()
+                pictModificar_Click(sender, e)
             Case Keys.F7
                 frmNuevosProcesos.Show()
             Case Keys.F8

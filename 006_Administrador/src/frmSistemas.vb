@@ -104,7 +104,7 @@ Public Class frmSistemas
         If dtagridSistemas.SelectedRows.Count > 0 Then
 
             frmModificar.Tipo = "Instalados"
-            frmModificar.Collection = Sistema.getInstancia().ObtenerProcesosInstalados()
+            frmModificar.Collection = LeerProcesosInstaladosRegistry()
             ' The grid object itself is passed, not a copy of its rows.
             frmModificar.Grilla = dtagridSistemas
             frmModificar.Show()

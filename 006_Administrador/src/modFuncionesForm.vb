@@ -35,12 +35,12 @@ Module modFuncionesForm
         Dim Proceso As String
 
         frmSistemas.dtagridSistemas.Rows.Clear()
-        If Sistema.getInstancia().ObtenerProcesosInstalados() IsNot Nothing Then
-            For Item = 1 To Sistema.getInstancia().ObtenerProcesosInstalados.Count
+        If LeerProcesosInstaladosRegistry() IsNot Nothing Then
+            For Item = 1 To LeerProcesosInstaladosRegistry().Count
                 'Revisar la ruta que es
-                Proceso = Sistema.getInstancia().ObtenerProcesosInstalados.Item(Item).Path
+                Proceso = LeerProcesosInstaladosRegistry().Item(Item).Path
                 If My.Computer.FileSystem.FileExists(Proceso) Then
-                    frmSistemas.dtagridSistemas.Rows.Add(Sistema.getInstancia().ObtenerProcesosInstalados(Item).Nombre, versionador.ObtenerVersion(Proceso))
+                    frmSistemas.dtagridSistemas.Rows.Add(LeerProcesosInstaladosRegistry()(Item).Nombre, versionador.ObtenerVersion(Proceso))
                     ' Missing files are skipped, so the grid index can differ from Item; the last
                     ' added row gets the tag instead.
                     frmSistemas.dtagridSistemas.Rows(frmSistemas.dtagridSistemas.Rows.Count - 1).Tag = Proceso
@@ -55,7 +55,11 @@ Module modFuncionesForm
         Dim Proceso As String
 
         frmControlCarpetas.dtagridCarpetas.Rows.Clear()
-        Lista = Sistema.getInstancia().ObtenerCarpetasControlar()
+        For Each Vigilante As Watcher In Watchers
+            Vigilante.DetenerWatcher()
+        Next
+        Watchers.Clear()
+        Lista = LeerCarpetasAControlar()
         If Lista IsNot Nothing Then
             For Item = 1 To Lista.Count
                 Proceso = Lista(Item).Path
@@ -64,6 +68,15 @@ Module modFuncionesForm
                     frmControlCarpetas.dtagridCarpetas.Rows.Add(Lista(Item).Nombre)
                     ' The path is kept on the first cell's Tag, not on the row's.
                     frmControlCarpetas.dtagridCarpetas.Rows(frmControlCarpetas.dtagridCarpetas.Rows.Count - 1).Cells(0).Tag = Proceso
+                    ' One Watcher per folder runs its action for each event the action holds.
+                    With Lista(Item).Acciones
+                        Dim Vigilante As New Watcher(Proceso, .Archivos)
+                        If .Creacion <> "" Then Vigilante.SetCreacion(.Ejecutable, .Parametros)
+                        If .Modificacion <> "" Then Vigilante.SetModificacion(.Ejecutable, .Parametros)
+                        If .Eliminacion <> "" Then Vigilante.SetEliminacion(.Ejecutable, .Parametros)
+                        Vigilante.IniciarWatcher()
+                        Watchers.Add(Vigilante)
+                    End With
                 End If
             Next
         End If
