@@ -41,7 +41,12 @@ Public Class ServiceController
 
     Public ReadOnly Property Status As ServiceControllerStatus
         Get
-            If Pid() = "" Then Return ServiceControllerStatus.Stopped
+            Dim Proceso As String = Pid()
+            If Proceso = "" Then Return ServiceControllerStatus.Stopped
+            ' mono-service catches SIGUSR1 once the service has started; a signal sent before that
+            ' would end the process, so until then the service is starting.
+            Dim Atrapadas As String = IO.File.ReadAllLines("/proc/" & Proceso & "/status").First(Function(L) L.StartsWith("SigCgt:")).Substring(7).Trim()
+            If (Convert.ToUInt64(Atrapadas, 16) And &H200UL) = 0 Then Return ServiceControllerStatus.StartPending
             If IO.File.Exists(MarcaPausa) Then Return ServiceControllerStatus.Paused
             Return ServiceControllerStatus.Running
         End Get
