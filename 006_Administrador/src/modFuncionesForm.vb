@@ -244,11 +244,11 @@ Module modFuncionesForm
     ''' nothing to stop.
     ''' </summary>
     Public Sub BorrarAControlar()
-        Dim Grilla As DataGridViewSelectedRowCollection
+        Dim Grilla As New List(Of DataGridViewRow)
         Dim Item As Integer
-        ' SelectedRows is read live, so the grid is rebuilt only after the loop; clearing its rows
-        ' earlier would also empty this selection.
-        Grilla = frmPrincipal.dtaGridExe.SelectedRows
+        ' The selected rows are copied first: stopping the processes rebuilds the grid, which
+        ' empties its selection.
+        Grilla.AddRange(frmPrincipal.dtaGridExe.SelectedRows.Cast(Of DataGridViewRow))
 
         'Matarlos
         MatarProcesosSeleccionados(frmPrincipal.dtaGridExe)
