@@ -59,6 +59,21 @@ Public Module Comun
         Return Registro
     End Function
 
+    ''' <summary>Stops every service that mono-service runs from the tests' folder, and waits for it.</summary>
+    Public Sub DetenerServicios()
+        For Each Proceso As String In Directory.GetDirectories("/proc")
+            Dim Linea As String = ""
+            Try
+                Linea = File.ReadAllText(Proceso & "/cmdline")
+            Catch ex As Exception
+            End Try
+            If Linea.Contains("mono-service") AndAlso Linea.Contains(AppDomain.CurrentDomain.BaseDirectory) Then
+                Process.Start("kill", "-TERM " & Path.GetFileName(Proceso)).WaitForExit()
+                Esperar(Function() Not Directory.Exists(Proceso), 15)
+            End If
+        Next
+    End Sub
+
     Public Sub Senal(ByVal Nombre As String, ByVal Cual As String)
         If File.Exists("/tmp/" & Nombre & ".lock") Then Process.Start("kill", "-" & Cual & " " & File.ReadAllText("/tmp/" & Nombre & ".lock").Trim()).WaitForExit()
     End Sub

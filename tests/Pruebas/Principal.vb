@@ -212,8 +212,7 @@ Public Class Principal
 
     Public Sub Dispose() Implements IDisposable.Dispose
         EnPantalla(AddressOf Cerrar)
-        Senal("AlphaMonitor", "TERM")
-        Esperar(Function() Not File.Exists("/tmp/AlphaMonitor.lock"))
+        DetenerServicios()
         For Each Nombre As String In {"adm_a", "adm_b", "adm_c"}
             Matar(Nombre)
         Next

@@ -150,8 +150,7 @@ Public Class Registro
 
     Public Sub Dispose() Implements IDisposable.Dispose
         EnPantalla(AddressOf Cerrar)
-        Senal("AlphaMonitor", "TERM")
-        Esperar(Function() Not File.Exists("/tmp/AlphaMonitor.lock"))
+        DetenerServicios()
         For Each Nombre As String In {"reg_a", "reg_b", "reg_c"}
             Matar(Nombre)
         Next

@@ -10,6 +10,7 @@ Public Class Servicios
     ''' falta is missing; a needs b started first; c needs d running; e is already running.
     ''' </summary>
     Private Function ConfigurarPasada() As Integer
+        DetenerServicios()
         Dim Lista As String = "<Proceso Nombre=""falta"" Ubicacion=""" & Carpeta & "/falta"" />"
         For Each Par As String() In {New String() {"serv_a", "serv_b", "Ejecutar"}, New String() {"serv_c", "serv_d", "Verificar"}}
             Lista &= "<Proceso Nombre=""" & Par(0) & """ Ubicacion=""" & Programa(Par(0)) & """><Condicion Nombre=""" & Par(1) & """ Ubicacion=""" & Programa(Par(1)) & """ Control=""" & Par(2) & """ /></Proceso>"
@@ -74,8 +75,7 @@ Public Class Servicios
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Senal("AlphaMonitor", "TERM")
-        Senal("Service1", "TERM")
+        DetenerServicios()
         For Each Nombre As String In {"serv_a", "serv_b", "serv_c", "serv_d", "serv_e"}
             Matar(Nombre)
         Next

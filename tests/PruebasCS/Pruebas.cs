@@ -100,7 +100,9 @@ namespace PruebasCS
 
         public void Dispose()
         {
+            string Pid = File.Exists("/tmp/AlphaMonitorCS.lock") ? File.ReadAllText("/tmp/AlphaMonitorCS.lock").Trim() : "";
             Senal("TERM");
+            Esperar(() => Pid == "" || !Directory.Exists("/proc/" + Pid), 15);
             foreach (string Nombre in new[] { "cs_reloj", "cs_a", "cs_b", "cs_c", "cs_d", "cs_e" }) Matar(Nombre);
         }
     }
