@@ -210,6 +210,8 @@ Public Class frmPrincipal
             ' stops until something enables it again.
             Timer1.Enabled = False
             ActualizarEstadosGrillaExe()
+            ' Mono repaints a row only when it is invalidated, not when its style changes.
+            dtaGridExe.Invalidate()
             Timer1.Enabled = True
         Catch ex As Exception
             MsgBox(ex.Message)
