@@ -29,7 +29,7 @@ Public Class ServiceController
     End Property
 
     Private Function Pid() As String
-        Dim Texto As String = Programa
+        Dim Texto As String = Programa ' throws when the service is not installed
         If Not IO.File.Exists(Bloqueo) Then Return ""
         Texto = IO.File.ReadAllText(Bloqueo).Trim()
         If Texto = "" OrElse Not IO.Directory.Exists("/proc/" & Texto) Then Return ""
