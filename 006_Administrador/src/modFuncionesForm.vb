@@ -33,14 +33,16 @@ Module modFuncionesForm
         Dim Item As Integer
         Dim versionador As New clsVersiones
         Dim Proceso As String
+        Dim Lista As Collection
 
         frmSistemas.dtagridSistemas.Rows.Clear()
-        If LeerProcesosInstaladosRegistry() IsNot Nothing Then
-            For Item = 1 To LeerProcesosInstaladosRegistry().Count
+        Lista = LeerProcesosInstaladosRegistry()
+        If Lista IsNot Nothing Then
+            For Item = 1 To Lista.Count
                 'Revisar la ruta que es
-                Proceso = LeerProcesosInstaladosRegistry().Item(Item).Path
+                Proceso = Lista.Item(Item).Path
                 If My.Computer.FileSystem.FileExists(Proceso) Then
-                    frmSistemas.dtagridSistemas.Rows.Add(LeerProcesosInstaladosRegistry()(Item).Nombre, versionador.ObtenerVersion(Proceso))
+                    frmSistemas.dtagridSistemas.Rows.Add(Lista(Item).Nombre, versionador.ObtenerVersion(Proceso))
                     ' Missing files are skipped, so the grid index can differ from Item; the last
                     ' added row gets the tag instead.
                     frmSistemas.dtagridSistemas.Rows(frmSistemas.dtagridSistemas.Rows.Count - 1).Tag = Proceso
