@@ -1,8 +1,8 @@
 Public Class frmControlCarpetas
 
     Private Sub pictAgregar_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pictAgregar.MouseLeave, pictModificar.MouseLeave, pictBorrar.MouseLeave, pictAcciones.MouseLeave, pictRuta.MouseLeave
-        ' This is a late-bound property set, so every control wired here must expose BorderStyle.
-        sender.borderstyle = BorderStyle.None
+        ' sender is converted to PictureBox, so every control wired here must be one.
+        QuitarBordeMouseLeave(sender)
     End Sub
 
     Private Sub Controles_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pictAgregar.MouseMove, pictModificar.MouseMove, pictBorrar.MouseMove, pictAcciones.MouseMove, pictRuta.MouseMove

@@ -79,7 +79,7 @@ Public Class frmLogs
     End Sub
 
     Private Sub Controles_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pictBrowser.MouseLeave
-        sender.borderstyle = BorderStyle.None
+        QuitarBordeMouseLeave(sender)
     End Sub
 
     Private Sub Controles_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pictBuscar.MouseMove, pictBrowser.MouseMove

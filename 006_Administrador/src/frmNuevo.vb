@@ -91,7 +91,7 @@ Public Class frmNuevo
         End If
     End Sub
     Private Sub pictCarpeta_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pictCarpeta.MouseLeave
-        pictCarpeta.BorderStyle = BorderStyle.None
+        QuitarBordeMouseLeave(pictCarpeta)
     End Sub
     Private Sub pictCarpeta_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pictCarpeta.MouseMove
         SeleccionarMouseMove(sender, Me, Me.ToolTip)

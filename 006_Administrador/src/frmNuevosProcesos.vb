@@ -16,7 +16,7 @@ Public Class frmNuevosProcesos
     End Sub
 
     Private Sub pictRuta_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pictRuta.MouseLeave
-        pictRuta.BorderStyle = BorderStyle.None
+        QuitarBordeMouseLeave(pictRuta)
     End Sub
 
     Private Sub pictRuta_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pictRuta.MouseMove

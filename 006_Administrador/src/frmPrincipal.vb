@@ -255,7 +255,7 @@ Public Class frmPrincipal
     End Sub
 
     Private Sub Controles_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pictAyuda.MouseLeave, pictBrowser.MouseLeave, pictModificar.MouseLeave, pictBorrar.MouseLeave, pictAgregar.MouseLeave, pictKill.MouseLeave, pictLogs.MouseLeave, pictAgregarVarios.MouseLeave, pictRuta.MouseLeave, pictInstalados.MouseLeave, pictKillAll.MouseLeave
-        sender.borderstyle = BorderStyle.None
+        QuitarBordeMouseLeave(sender)
     End Sub
 
     Private Sub Controles_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pictAyuda.MouseMove, pictBrowser.MouseMove, pictModificar.MouseMove, pictBorrar.MouseMove, pictAgregar.MouseMove, pictKill.MouseMove, pictLogs.MouseMove, pictAgregarVarios.MouseMove, pictRuta.MouseMove, pictInstalados.MouseMove, pictKillAll.MouseMove, pictControlCarpetas.MouseMove

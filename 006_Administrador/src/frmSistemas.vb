@@ -56,7 +56,7 @@ Public Class frmSistemas
     End Sub
 
     Private Sub pictRuta_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pictRuta.MouseLeave
-        sender.borderstyle = BorderStyle.None
+        QuitarBordeMouseLeave(sender)
     End Sub
 
     Private Sub pictRuta_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pictRuta.MouseMove
@@ -89,7 +89,7 @@ Public Class frmSistemas
     End Sub
 
     Private Sub pictAgregar_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pictAgregar.MouseLeave
-        sender.borderstyle = BorderStyle.None
+        QuitarBordeMouseLeave(sender)
     End Sub
 
     Private Sub Controles_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pictAgregar.MouseMove, _

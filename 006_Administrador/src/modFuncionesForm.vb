@@ -219,6 +219,14 @@ Module modFuncionesForm
         End If
 
     End Sub
+    ''' <summary>
+    ''' Clears a picture's hover border once the pointer is outside it. Under Mono a new border
+    ''' style rebuilds the picture's window, and the old window's end raises MouseLeave with the
+    ''' pointer still inside; clearing the border then would rebuild it again, endlessly.
+    ''' </summary>
+    Public Sub QuitarBordeMouseLeave(ByVal Picture As PictureBox)
+        If Not Picture.ClientRectangle.Contains(Picture.PointToClient(Control.MousePosition)) Then Picture.BorderStyle = BorderStyle.None
+    End Sub
     Public Sub MatarProcesosSeleccionados(ByVal DataGrid As DataGridView)
         'Heredar clase memoria de Matador
         Dim Matador As clsMemoria

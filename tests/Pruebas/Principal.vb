@@ -126,6 +126,30 @@ Public Class Principal
     End Sub
 
     <Fact>
+    Public Sub SigueAbiertoTrasAbrirYCerrarLaAyudaVariasVeces()
+        EnPantalla(Sub()
+                       Abrir()
+                       Dim Icono As PictureBox = Formas.frmPrincipal.pictAyuda
+                       ' The window moves so that the pointer rests on the help icon, as when a person clicks it.
+                       Dim Sobre As Point = Icono.PointToScreen(New Point(5, 5))
+                       Formas.frmPrincipal.Location += New Size(Control.MousePosition.X - Sobre.X, Control.MousePosition.Y - Sobre.Y)
+                       Pausa(500)
+                       For Vez As Integer = 1 To 6
+                           GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Icono, {New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0)})
+                           Pausa(300)
+                           Dim Ventana As IntPtr = Icono.Handle
+                           Pausa(500)
+                           Assert.Equal(Ventana, Icono.Handle)
+                           Clic(Icono)
+                           Tecla(Formas.frmAyuda.dtaGridAyuda, Keys.Escape)
+                       Next
+                   End Sub)
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        EnPantalla(Sub() Assert.True(Formas.frmPrincipal.Visible))
+    End Sub
+
+    <Fact>
     Public Sub IniciaPausaYDetieneElServicio()
         EscribirConfiguracion("")
         EnPantalla(Sub()
