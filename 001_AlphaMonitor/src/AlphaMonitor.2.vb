@@ -324,21 +324,20 @@ Public Class XML
         Dim Nodo As XmlNode
         Dim Archivo As Microsoft.VisualBasic.MyServices.FileSystemProxy
         Archivo = My.Computer.FileSystem
-        ' The entry is removed only while the executable still exists on disk. If it no longer
-        ' exists, only the message is shown.
-        If Archivo.FileExists(Path) Then
-            Dim XML As New XmlDocument
-            XML.Load(RutaXML)
-            ' This path is relative, but it is evaluated from the document node, so it selects the
-            ' same nodes as "/doc/...".
-            Nodo = XML.SelectSingleNode("doc/Procesos/Controlar/Proceso[@Ubicacion=""" & Path & """]")
-            If Not (Nodo Is Nothing) Then
-                Nodo.ParentNode.RemoveChild(Nodo)
-            End If
-            XML.Save(RutaXML)
-        Else
+        ' An executable that no longer exists on disk is named in a message, and its entry is
+        ' removed all the same.
+        If Not Archivo.FileExists(Path) Then
             MsgBox("El Archivo : " & Path & "no existe")
         End If
+        Dim XML As New XmlDocument
+        XML.Load(RutaXML)
+        ' This path is relative, but it is evaluated from the document node, so it selects the
+        ' same nodes as "/doc/...".
+        Nodo = XML.SelectSingleNode("doc/Procesos/Controlar/Proceso[@Ubicacion=""" & Path & """]")
+        If Not (Nodo Is Nothing) Then
+            Nodo.ParentNode.RemoveChild(Nodo)
+        End If
+        XML.Save(RutaXML)
         Archivo = Nothing
         Sistema.getInstancia.IniciarServicio()
     End Sub
@@ -430,22 +429,23 @@ Public Class XML
         Dim Nodo As XmlNode
         Dim Archivo As Microsoft.VisualBasic.MyServices.FileSystemProxy
         Archivo = My.Computer.FileSystem
-        ' The existence check uses the controlled process path, not PathCondicion.
-        If Archivo.FileExists(Path) Then
-            Dim XML As New XmlDocument
-            XML.Load(RutaXML)
-            Nodo = XML.SelectSingleNode("/doc/Procesos/Controlar/Proceso[@Ubicacion=""" & Path & """]")
-            If Not (Nodo Is Nothing) Then
-                For Each nodohijo As XmlNode In Nodo.ChildNodes
-                    If nodohijo.Attributes("Ubicacion").Value = PathCondicion Then
-                        Nodo.RemoveChild(nodohijo)
-                    End If
-                Next
-            End If
-            XML.Save(RutaXML)
-        Else
+        ' The existence check uses the controlled process path, not PathCondicion; a missing
+        ' file is named in a message and its conditions are removed all the same.
+        If Not Archivo.FileExists(Path) Then
             MsgBox("El Archivo : " & Path & "no existe")
         End If
+        Dim XML As New XmlDocument
+        XML.Load(RutaXML)
+        Nodo = XML.SelectSingleNode("/doc/Procesos/Controlar/Proceso[@Ubicacion=""" & Path & """]")
+        If Not (Nodo Is Nothing) Then
+            ' A copy of the list is walked, so removing one condition does not end the loop.
+            For Each nodohijo As XmlNode In Nodo.ChildNodes.Cast(Of XmlNode).ToList()
+                If nodohijo.Attributes("Ubicacion").Value = PathCondicion Then
+                    Nodo.RemoveChild(nodohijo)
+                End If
+            Next
+        End If
+        XML.Save(RutaXML)
         Archivo = Nothing
         Sistema.getInstancia.IniciarServicio()
     End Sub

@@ -65,7 +65,6 @@ Public Class AlphaMonitor
         'Add code here to start your service. Returns control to the OS after 
         'setting up.
 
-        EventLog.Clear()
         Dim objTimerCallback As New System.Threading.TimerCallback(AddressOf EjecutarProcesos)
         ' First tick comes after 10000 ms, then every 10000 ms; the field keeps the timer
         ' referenced so it is not collected.
@@ -76,7 +75,6 @@ Public Class AlphaMonitor
     Protected Overrides Sub OnStop()
         'Add code here to perform any tear-down necessary to stop your service.
 
-        EventLog.Clear()
         Timer.Dispose()
 
         Log.getLog.Info("------------ Servicio Detenido ------------")

@@ -29,15 +29,18 @@ Public Class ArchivoTexto
     Public Function ObtenerProcesosAControlar() As Collection
         Dim Lector As New clsLectorEscritorArchivoTexto(RutaArchivoEjecutar, True, False, False)
         Dim Colection As New Collection
-        Do Until Lector.FinArchivo
-            Dim Linea As String = Lector.LeerLinea
-            Dim Proceso As Proceso
-            Dim Datos() As String = Split(Linea, "----")
-            Proceso = New Proceso(Datos(1))
-            Proceso.Nombre = Datos(0)
-            Colection.Add(Proceso)
-        Loop
-        Lector.CerrarArchivo()
+        Try
+            Do Until Lector.FinArchivo
+                Dim Linea As String = Lector.LeerLinea
+                Dim Proceso As Proceso
+                Dim Datos() As String = Split(Linea, "----")
+                Proceso = New Proceso(Datos(1))
+                Proceso.Nombre = Datos(0)
+                Colection.Add(Proceso)
+            Loop
+        Finally
+            Lector.CerrarArchivo()
+        End Try
         Return Colection
     End Function
 
@@ -45,9 +48,8 @@ Public Class ArchivoTexto
 
         Dim Lector As New clsLectorEscritorArchivoTexto(RutaArchivoEjecutar, False, True, False)
         Dim sysFichero As Microsoft.VisualBasic.MyServices.FileSystemProxy = My.Computer.FileSystem
-        ' Name is the file name with its extension removed everywhere it appears: "x.exe.tool.exe"
-        ' gives "x.tool".
-        Dim Nombre As String = Replace(sysFichero.GetName(Path), sysFichero.GetFileInfo(Path).Extension, "")
+        ' Name is the file name without its last extension: "x.exe.tool.exe" gives "x.exe.tool".
+        Dim Nombre As String = System.IO.Path.GetFileNameWithoutExtension(Path)
         Lector.EscribirLinea(Nombre & "----" & Path)
         sysFichero = Nothing
         Lector.CerrarArchivo()
@@ -63,18 +65,22 @@ Public Class ArchivoTexto
 
         Dim Lector As New clsLectorEscritorArchivoTexto(RutaArchivoEjecutar, True, False, False)
         Dim LectorTemporal As New clsLectorEscritorArchivoTexto(Replace(RutaArchivoEjecutar, ".txt", "2.txt"), False, True)
-        Do Until Lector.FinArchivo
-            Dim Linea As String = Lector.LeerLinea
-            Dim Datos() As String = Split(Linea, "----")
-            If Datos(1) <> Path Then
-                ' Kept lines are rebuilt from the first two fields only, so any text after a
-                ' second "----" is lost.
-                LectorTemporal.EscribirLinea(Datos(0) & "----" & Datos(1))
-            End If
-        Loop
-        ' Both files are closed before the second pass reopens them with their roles swapped.
-        Lector.CerrarArchivo()
-        LectorTemporal.CerrarArchivo()
+        Try
+            Do Until Lector.FinArchivo
+                Dim Linea As String = Lector.LeerLinea
+                Dim Datos() As String = Split(Linea, "----")
+                If Datos(1) <> Path Then
+                    ' Kept lines are rebuilt from the first two fields only, so any text after a
+                    ' second "----" is lost.
+                    LectorTemporal.EscribirLinea(Datos(0) & "----" & Datos(1))
+                End If
+            Loop
+        Finally
+            ' Both files are closed before the second pass reopens them with their roles swapped,
+            ' and also when a line without "----" ends the first pass.
+            Lector.CerrarArchivo()
+            LectorTemporal.CerrarArchivo()
+        End Try
 
         Lector = New clsLectorEscritorArchivoTexto(RutaArchivoEjecutar, False, True, True)
         LectorTemporal = New clsLectorEscritorArchivoTexto(Replace(RutaArchivoEjecutar, ".txt", "2.txt"), True, False)

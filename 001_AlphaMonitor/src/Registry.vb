@@ -139,10 +139,16 @@ Public Class Registry
 
     Public Sub ModificarCarpeta(ByVal NombreCarpeta As String, ByVal NuevoValor As String, ByVal NuevoNombre As String)
         With My.Computer.Registry
-            ' A rename is a delete followed by a write under the new name. If the old name is
-            ' missing, DeleteValue throws before anything is written.
+            ' A rename is a delete followed by a write under the new name, and the actions move to
+            ' the subkey of the new name. If the old name is missing, DeleteValue throws before
+            ' anything is written.
+            Dim Accion As Accion = ObtenerAccion(NombreCarpeta)
             .LocalMachine.OpenSubKey("SOFTWARE", True).OpenSubKey("AlphaMonitor", True).OpenSubKey("Carpetas", True).DeleteValue(NombreCarpeta)
             .LocalMachine.OpenSubKey("SOFTWARE", True).OpenSubKey("AlphaMonitor", True).OpenSubKey("Carpetas", True).SetValue(NuevoNombre, NuevoValor)
+            If NuevoNombre <> NombreCarpeta Then
+                .LocalMachine.DeleteSubKeyTree("SOFTWARE\AlphaMonitor\Carpetas\" & NombreCarpeta, False)
+                AgregarAccion(NuevoNombre, Accion)
+            End If
         End With
     End Sub
 

@@ -13,11 +13,13 @@ Public Class Servicio
     Public Sub New(ByVal Nombre As String, ByVal Equipo As String)
         cls_Nombre = Nombre
         cls_Servicio.ServiceName = Nombre
-        ' Fills Estado at construction.
-        EstadoServicio()
         If Equipo = "" Then
             cls_Servicio.MachineName = "."
+        Else
+            cls_Servicio.MachineName = Equipo
         End If
+        ' Fills Estado at construction, from the chosen computer.
+        EstadoServicio()
 
     End Sub
 
@@ -35,8 +37,10 @@ Public Class Servicio
                     cls_Servicio.Continue()
                 Else
                     cls_Servicio.Start()
-                    ' Returns only after the service reports Running.
-                    While cls_Estado <> "Iniciado"
+                    ' Returns once the service reports Running, or after 30 s, as when it fails
+                    ' and stops again.
+                    Dim Limite As Date = Now.AddSeconds(30)
+                    While cls_Estado <> "Iniciado" And Now < Limite
                         EstadoServicio()
                     End While
                 End If
@@ -58,7 +62,8 @@ Public Class Servicio
             ' If the service is already paused or pausing, no request is sent.
             If Not cls_Servicio.Status = ServiceControllerStatus.Paused And Not cls_Servicio.Status = ServiceControllerStatus.PausePending Then
                 cls_Servicio.Pause()
-                While cls_Estado <> "Pausado"
+                Dim Limite As Date = Now.AddSeconds(30)
+                While cls_Estado <> "Pausado" And Now < Limite
                     EstadoServicio()
                 End While
             End If
@@ -78,7 +83,8 @@ Public Class Servicio
             ' If the service is already stopped or stopping, no request is sent.
             If Not cls_Servicio.Status = ServiceControllerStatus.Stopped And Not cls_Servicio.Status = ServiceControllerStatus.StopPending Then
                 cls_Servicio.Stop()
-                While cls_Estado <> "Detenido"
+                Dim Limite As Date = Now.AddSeconds(30)
+                While cls_Estado <> "Detenido" And Now < Limite
                     EstadoServicio()
                 End While
             End If

@@ -29,9 +29,8 @@ Public Class clsCriptografia
             AES.Key = hash
             AES.Mode = System.Security.Cryptography.CipherMode.ECB
             Dim DESEncrypter As System.Security.Cryptography.ICryptoTransform = AES.CreateEncryptor
-            ' ASCII encoding turns any non-ASCII character into "?", so such text does not
-            ' round-trip.
-            Dim Buffer As Byte() = System.Text.ASCIIEncoding.ASCII.GetBytes(input)
+            ' UTF-8 keeps accented characters, and gives the same bytes as ASCII for plain text.
+            Dim Buffer As Byte() = System.Text.Encoding.UTF8.GetBytes(input)
             encrypted = Convert.ToBase64String(DESEncrypter.TransformFinalBlock(Buffer, 0, Buffer.Length))
             Return encrypted
         Catch
@@ -60,7 +59,7 @@ Public Class clsCriptografia
             ' Invalid Base64, or a wrong pass that fails the padding check, lands in the Catch and
             ' returns Nothing.
             Dim Buffer As Byte() = Convert.FromBase64String(input)
-            decrypted = System.Text.ASCIIEncoding.ASCII.GetString(DESDecrypter.TransformFinalBlock(Buffer, 0, Buffer.Length))
+            decrypted = System.Text.Encoding.UTF8.GetString(DESDecrypter.TransformFinalBlock(Buffer, 0, Buffer.Length))
             Return decrypted
         Catch
             Return Nothing

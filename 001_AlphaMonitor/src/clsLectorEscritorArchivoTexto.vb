@@ -75,7 +75,7 @@ Public Class clsLectorEscritorArchivoTexto
 
         If Lectura = True Then
             ' Throws FileNotFoundException if the file does not exist.
-            Lector = New StreamReader(RutaArchivo)
+            Lector = New StreamReader(New FileStream(RutaArchivo, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
         End If
 
     End Sub
@@ -98,7 +98,7 @@ Public Class clsLectorEscritorArchivoTexto
         End If
 
         If Lectura = True Then
-            Lector = New StreamReader(RutaArchivo, Codificacion)
+            Lector = New StreamReader(New FileStream(RutaArchivo, FileMode.Open, FileAccess.Read, FileShare.ReadWrite), Codificacion)
         End If
 
     End Sub
@@ -125,7 +125,7 @@ Public Class clsLectorEscritorArchivoTexto
         End If
 
         If Lectura = True Then
-            Lector = New StreamReader(RutaArchivo)
+            Lector = New StreamReader(New FileStream(RutaArchivo, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
         End If
 
     End Sub
@@ -143,14 +143,14 @@ Public Class clsLectorEscritorArchivoTexto
 
         If Escritura = True Then
             If Sobreescribir = True Then
-                Escritor = New StreamWriter(RutaArchivo)
+                Escritor = New StreamWriter(RutaArchivo, False, Codificacion)
             Else
-                Escritor = New StreamWriter(RutaArchivo, True)
+                Escritor = New StreamWriter(RutaArchivo, True, Codificacion)
             End If
         End If
 
         If Lectura = True Then
-            Lector = New StreamReader(RutaArchivo, Codificacion)
+            Lector = New StreamReader(New FileStream(RutaArchivo, FileMode.Open, FileAccess.Read, FileShare.ReadWrite), Codificacion)
         End If
 
     End Sub
@@ -165,11 +165,12 @@ Public Class clsLectorEscritorArchivoTexto
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function Leer(ByVal Desde As Integer, ByVal CantCaracteres As Integer) As String
-        Dim Total As String = ""
+        Dim Total(CantCaracteres - 1) As Char
 
-        Lector.Read(Total, Desde, CantCaracteres)
-
-        Return Total
+        ' Desde is a byte position in the file; the reader's buffer is dropped after moving.
+        Lector.BaseStream.Position = Desde
+        Lector.DiscardBufferedData()
+        Return New String(Total, 0, Lector.Read(Total, 0, CantCaracteres))
     End Function
 
     ''' <summary>

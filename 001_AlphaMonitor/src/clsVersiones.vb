@@ -41,7 +41,7 @@ Public Class clsVersiones
                 For I As Integer = 0 To Cantidad - 1
                     ' FileInfo.Extension includes the dot, so Extension must be given as ".dll",
                     ' not "dll".
-                    If .GetFileInfo(Archivos(I).ToString()).Extension = Extension Then
+                    If String.Equals(.GetFileInfo(Archivos(I).ToString()).Extension, Extension, StringComparison.OrdinalIgnoreCase) Then
                         VersionArchivo = FileVersionInfo.GetVersionInfo(Archivos(I).ToString())
 
                         ArchivoEncontrado = New Archivo

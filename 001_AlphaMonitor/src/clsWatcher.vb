@@ -138,7 +138,9 @@ Public Class clsWatcher
                 ' This local Process shadows the Proceso field; the check above used the field.
                 Dim Proceso As New Process
                 Proceso.StartInfo.FileName = Ejecutable
+                Proceso.StartInfo.Arguments = Parametros
                 Proceso.Start()
+                Proceso.Dispose()
             End If
         End If
     End Sub
@@ -158,7 +160,9 @@ Public Class clsWatcher
             If Not Memoria.EstaEnMemoria(Proceso.NombreEjecutable) Then
                 Dim Proceso As New Process
                 Proceso.StartInfo.FileName = Ejecutable
+                Proceso.StartInfo.Arguments = Parametros
                 Proceso.Start()
+                Proceso.Dispose()
             End If
         End If
     End Sub
@@ -177,7 +181,9 @@ Public Class clsWatcher
             If Not Memoria.EstaEnMemoria(Proceso.NombreEjecutable) Then
                 Dim Proceso As New Process
                 Proceso.StartInfo.FileName = Ejecutable
+                Proceso.StartInfo.Arguments = Parametros
                 Proceso.Start()
+                Proceso.Dispose()
             End If
         End If
     End Sub

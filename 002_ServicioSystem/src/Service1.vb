@@ -49,7 +49,6 @@ Public Class Service1
 #Region "Inicio y Fin de Servicio"
     Protected Overrides Sub OnStart(ByVal args() As String)
 
-        EventLog.Clear()
         Dim timerDelegate As New TimerCallback(AddressOf EjecutarProcesos)
         ' The first pass runs after 10 s and then every 10 s. Callbacks run on thread-pool
         ' threads, so a slow pass can overlap the next one.
@@ -60,7 +59,6 @@ Public Class Service1
 
     Protected Overrides Sub OnStop()
 
-        EventLog.Clear()
         Timer.Dispose()
         getLog.Info("------------ Servicio Detenido ------------")
 

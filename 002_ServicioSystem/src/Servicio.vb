@@ -20,11 +20,13 @@ Public Class Servicio
 
         cls_Nombre = Nombre
         cls_Servicio.ServiceName = Nombre
-        ' The status is read before MachineName is set; "." is the local computer.
-        EstadoServicio()
+        ' "." is the local computer; the status is read from the chosen one.
         If Equipo = "" Then
             cls_Servicio.MachineName = "."
+        Else
+            cls_Servicio.MachineName = Equipo
         End If
+        EstadoServicio()
 
     End Sub
 
@@ -38,9 +40,10 @@ Public Class Servicio
                     cls_Servicio.[Continue]()
                 Else
                     cls_Servicio.Start()
-                    ' Polls with no delay or limit, so this call returns only once the service
-                    ' reports Running.
-                    Do While cls_Estado <> "Iniciado"
+                    ' Polls with no delay until the service reports Running, or for 30 s at most,
+                    ' as when it fails and stops again.
+                    Dim Limite As Date = Now.AddSeconds(30)
+                    Do While cls_Estado <> "Iniciado" And Now < Limite
                         EstadoServicio()
                     Loop
                 End If
@@ -58,7 +61,8 @@ Public Class Servicio
             cls_Servicio.Refresh()
             If Not cls_Servicio.Status = ServiceControllerStatus.Paused And Not cls_Servicio.Status = ServiceControllerStatus.PausePending Then
                 cls_Servicio.Pause()
-                Do While cls_Estado <> "Pausado"
+                Dim Limite As Date = Now.AddSeconds(30)
+                Do While cls_Estado <> "Pausado" And Now < Limite
                     EstadoServicio()
                 Loop
             End If
@@ -73,7 +77,8 @@ Public Class Servicio
             cls_Servicio.Refresh()
             If Not cls_Servicio.Status = ServiceControllerStatus.Stopped And Not cls_Servicio.Status = ServiceControllerStatus.StopPending Then
                 cls_Servicio.[Stop]()
-                Do While cls_Estado <> "Detenido"
+                Dim Limite As Date = Now.AddSeconds(30)
+                Do While cls_Estado <> "Detenido" And Now < Limite
                     EstadoServicio()
                 Loop
             End If

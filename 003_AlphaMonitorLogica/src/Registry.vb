@@ -158,10 +158,15 @@ Public Class Registry
         With My.Computer.Registry
 
             ' The delete runs before the set, so passing the same name for both just replaces the
-            ' path. DeleteValue throws if NombreCarpeta has no value. The action subkey keeps its
-            ' old name.
+            ' path. DeleteValue throws if NombreCarpeta has no value. A new name takes the action
+            ' subkey with it.
+            Dim Accion As Accion = ObtenerAccion(NombreCarpeta)
             .LocalMachine.OpenSubKey("SOFTWARE", True).OpenSubKey("AlphaMonitor", True).OpenSubKey("Carpetas", True).DeleteValue(NombreCarpeta)
             .LocalMachine.OpenSubKey("SOFTWARE", True).OpenSubKey("AlphaMonitor", True).OpenSubKey("Carpetas", True).SetValue(NuevoNombre, NuevoValor)
+            If NuevoNombre <> NombreCarpeta Then
+                .LocalMachine.DeleteSubKeyTree("SOFTWARE\AlphaMonitor\Carpetas\" & NombreCarpeta, False)
+                AgregarAccion(NuevoNombre, Accion)
+            End If
         End With
 
     End Sub

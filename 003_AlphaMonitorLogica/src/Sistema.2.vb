@@ -18,7 +18,7 @@ Public Class clsCriptografia
             AES.Key = hash
             AES.Mode = System.Security.Cryptography.CipherMode.ECB
             Dim DESEncrypter As System.Security.Cryptography.ICryptoTransform = AES.CreateEncryptor
-            Dim Buffer As Byte() = System.Text.ASCIIEncoding.ASCII.GetBytes(input)
+            Dim Buffer As Byte() = System.Text.Encoding.UTF8.GetBytes(input)
             encrypted = Convert.ToBase64String(DESEncrypter.TransformFinalBlock(Buffer, 0, Buffer.Length))
             Return encrypted
         Catch ex As Exception
@@ -49,7 +49,7 @@ Public Class clsCriptografia
             AES.Mode = System.Security.Cryptography.CipherMode.ECB
             Dim DESDecrypter As System.Security.Cryptography.ICryptoTransform = AES.CreateDecryptor
             Dim Buffer As Byte() = Convert.FromBase64String(input)
-            decrypted = System.Text.ASCIIEncoding.ASCII.GetString(DESDecrypter.TransformFinalBlock(Buffer, 0, Buffer.Length))
+            decrypted = System.Text.Encoding.UTF8.GetString(DESDecrypter.TransformFinalBlock(Buffer, 0, Buffer.Length))
             Return decrypted
         Catch ex As Exception
             Return Nothing
@@ -102,7 +102,7 @@ Public Class clsLectorEscritorArchivoTexto
             Me.Escritor = New StreamWriter(RutaArchivo)
         End If
         If Lectura Then
-            Me.Lector = New StreamReader(RutaArchivo)
+            Me.Lector = New StreamReader(New FileStream(RutaArchivo, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
         End If
     End Sub
 
@@ -116,7 +116,7 @@ Public Class clsLectorEscritorArchivoTexto
             Me.Escritor = New StreamWriter(RutaArchivo, False, Codificacion)
         End If
         If Lectura Then
-            Me.Lector = New StreamReader(RutaArchivo, Codificacion)
+            Me.Lector = New StreamReader(New FileStream(RutaArchivo, FileMode.Open, FileAccess.Read, FileShare.ReadWrite), Codificacion)
         End If
     End Sub
 
@@ -135,7 +135,7 @@ Public Class clsLectorEscritorArchivoTexto
 
         End If
         If Lectura Then
-            Me.Lector = New StreamReader(RutaArchivo)
+            Me.Lector = New StreamReader(New FileStream(RutaArchivo, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
         End If
 
     End Sub
@@ -149,13 +149,13 @@ Public Class clsLectorEscritorArchivoTexto
         Me.RutaArchivo = RutaArchivo
         If Escritura Then
             If Sobreescribir Then
-                Me.Escritor = New StreamWriter(RutaArchivo)
+                Me.Escritor = New StreamWriter(RutaArchivo, False, Codificacion)
             Else
-                Me.Escritor = New StreamWriter(RutaArchivo, True)
+                Me.Escritor = New StreamWriter(RutaArchivo, True, Codificacion)
             End If
         End If
         If Lectura Then
-            Me.Lector = New StreamReader(RutaArchivo, Codificacion)
+            Me.Lector = New StreamReader(New FileStream(RutaArchivo, FileMode.Open, FileAccess.Read, FileShare.ReadWrite), Codificacion)
         End If
 
     End Sub
@@ -169,9 +169,11 @@ Public Class clsLectorEscritorArchivoTexto
     ''' <returns>Los primeros CantCaracteres de la linea </returns>
     Public Function Leer(ByVal Desde As Integer, ByVal CantCaracteres As Integer) As String
         Dim str As String = ""
-        Dim Buffer(Desde + CantCaracteres - 1) As Char
-        Dim Leidos As Integer = Lector.Read(Buffer, Desde, CantCaracteres)
-        str = New String(Buffer, Desde, Leidos)
+        Dim Buffer(CantCaracteres - 1) As Char
+        Lector.BaseStream.Position = Desde
+        Lector.DiscardBufferedData()
+        Dim Leidos As Integer = Lector.Read(Buffer, 0, CantCaracteres)
+        str = New String(Buffer, 0, Leidos)
         Return str
     End Function
 
@@ -361,7 +363,7 @@ Public Class clsVersiones
             Dim Archivos As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = FS.GetFiles(Path)
             Dim VInfProceso As FileVersionInfo
             For J As Integer = 0 To (I - 1)
-                If FS.GetFileInfo(Archivos(J).ToString).Extension = Extension Then
+                If String.Equals(FS.GetFileInfo(Archivos(J).ToString).Extension, Extension, StringComparison.OrdinalIgnoreCase) Then
                     VInfProceso = FileVersionInfo.GetVersionInfo(Archivos(J).ToString)
                     ArchivoEncontrado = New Archivo()
                     ArchivoEncontrado.Nombre = FS.GetFileInfo(Archivos(J).ToString).Name

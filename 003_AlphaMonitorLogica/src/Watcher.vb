@@ -102,7 +102,9 @@ Public Class Watcher
         ElseIf Not Memoria.EstaEnMemoria(Me.Proceso.NombreEjecutable) Then
             Dim p As New System.Diagnostics.Process
             p.StartInfo.FileName = Ejecutable
+            p.StartInfo.Arguments = Parametros
             p.Start()
+            p.Dispose()
         End If
 
 
@@ -113,7 +115,9 @@ Public Class Watcher
         ElseIf Not Memoria.EstaEnMemoria(Me.Proceso.NombreEjecutable) Then
             Dim p As New System.Diagnostics.Process
             p.StartInfo.FileName = Ejecutable
+            p.StartInfo.Arguments = Parametros
             p.Start()
+            p.Dispose()
         End If
 
 
@@ -125,7 +129,9 @@ Public Class Watcher
         ElseIf Not Memoria.EstaEnMemoria(Me.Proceso.NombreEjecutable) Then
             Dim p As New System.Diagnostics.Process
             p.StartInfo.FileName = Ejecutable
+            p.StartInfo.Arguments = Parametros
             p.Start()
+            p.Dispose()
         End If
 
 

@@ -95,20 +95,20 @@ Public Class XML
     Public Sub BorrarProcesoAControlarXML(ByVal Path As String)
 
         Dim FS = My.Computer.FileSystem
-        If FS.FileExists(Path) Then
-            Dim Documento As New XmlDocument
-            Documento.Load(RutaXML)
-            Dim Nodo As XmlNode
-            Nodo = Documento.SelectSingleNode("doc/Procesos/Controlar/Proceso[@Ubicacion=" & Chr(34) & Path & Chr(34) & "]")
-
-            If Nodo IsNot Nothing Then
-                Nodo.ParentNode.RemoveChild(Nodo)
-            End If
-
-            Documento.Save(RutaXML)
-        Else
+        ' A missing executable is named in a message, and its entry is removed all the same.
+        If Not FS.FileExists(Path) Then
             MsgBox("El Archivo : " & Path & "no existe")
         End If
+        Dim Documento As New XmlDocument
+        Documento.Load(RutaXML)
+        Dim Nodo As XmlNode
+        Nodo = Documento.SelectSingleNode("doc/Procesos/Controlar/Proceso[@Ubicacion=" & Chr(34) & Path & Chr(34) & "]")
+
+        If Nodo IsNot Nothing Then
+            Nodo.ParentNode.RemoveChild(Nodo)
+        End If
+
+        Documento.Save(RutaXML)
 
         FS = Nothing
 
@@ -205,26 +205,27 @@ Public Class XML
 
     Public Sub BorrarCondicionEjecucion(ByVal Path As String, ByVal PathCondicion As String)
         Dim FS = My.Computer.FileSystem
-        If FS.FileExists(Path) Then
-            Dim Documento As New XmlDocument
-            Documento.Load(RutaXML)
-            Dim Nodo As XmlNode
-            Dim Condiciones As XmlNode
-            Nodo = Documento.SelectSingleNode("/doc/Procesos/Controlar/Proceso[@Ubicacion=" & Chr(34) & Path & Chr(34) & "]")
-
-            If Nodo IsNot Nothing Then
-                For Each Condiciones In Nodo.ChildNodes
-                    If Condiciones.Attributes("Ubicacion").Value = PathCondicion Then
-                        Nodo.RemoveChild(Condiciones)
-                    End If
-                Next
-
-            End If
-
-            Documento.Save(RutaXML)
-        Else
+        ' A missing executable is named in a message, and its conditions are removed all the same.
+        If Not FS.FileExists(Path) Then
             MsgBox("El Archivo : " & Path & "no existe")
         End If
+        Dim Documento As New XmlDocument
+        Documento.Load(RutaXML)
+        Dim Nodo As XmlNode
+        Dim Condiciones As XmlNode
+        Nodo = Documento.SelectSingleNode("/doc/Procesos/Controlar/Proceso[@Ubicacion=" & Chr(34) & Path & Chr(34) & "]")
+
+        If Nodo IsNot Nothing Then
+            ' A copy of the list is walked, so removing one condition does not end the loop.
+            For Each Condiciones In Nodo.ChildNodes.Cast(Of XmlNode).ToList()
+                If Condiciones.Attributes("Ubicacion").Value = PathCondicion Then
+                    Nodo.RemoveChild(Condiciones)
+                End If
+            Next
+
+        End If
+
+        Documento.Save(RutaXML)
 
         FS = Nothing
     End Sub

@@ -77,6 +77,7 @@ Public Class clsWatcher
                 Procss.StartInfo.FileName = Ejecutable
                 Procss.StartInfo.Arguments = Parametros
                 Procss.Start()
+                Procss.Dispose()
             End If
         End If
     End Sub
@@ -90,6 +91,7 @@ Public Class clsWatcher
                 Procss.StartInfo.FileName = Ejecutable
                 Procss.StartInfo.Arguments = Parametros
                 Procss.Start()
+                Procss.Dispose()
             End If
         End If
     End Sub
@@ -103,6 +105,7 @@ Public Class clsWatcher
                 Procss.StartInfo.FileName = Ejecutable
                 Procss.StartInfo.Arguments = Parametros
                 Procss.Start()
+                Procss.Dispose()
             End If
         End If
     End Sub

@@ -30,7 +30,6 @@ namespace AlphaMonitor {
         }
 
         protected override void OnStart(string[] args) {
-            EventLog.Clear();
             System.Threading.TimerCallback TimerDelegate;
             TimerDelegate = new System.Threading.TimerCallback(EjecutarProcesos);
             // The first pass runs 10 seconds after start and then every 10 seconds. Callbacks run
@@ -40,7 +39,6 @@ namespace AlphaMonitor {
         }
 
         protected override void OnStop() {
-            EventLog.Clear();
             Timer.Dispose();
             Sistema.getInstancia().EscribirLog("------------ Servicio Detenido ------------");
         }

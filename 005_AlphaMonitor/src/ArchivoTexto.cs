@@ -36,15 +36,18 @@ namespace AlphaMonitor {
             string Registro;
             string[] Datos;
             Microsoft.VisualBasic.Collection P = new Microsoft.VisualBasic.Collection();
-            while (!(Archivo.FinArchivo())) {
-                Registro = Archivo.LeerLinea();
-                Datos = Strings.Split(Registro, "----", -1, Microsoft.VisualBasic.CompareMethod.Binary);
-                Proceso Proceso;
-                Proceso = new Proceso(Datos[1]);
-                Proceso.Nombre = Datos[0];
-                P.Add(Proceso, null, null, null);
+            try {
+                while (!(Archivo.FinArchivo())) {
+                    Registro = Archivo.LeerLinea();
+                    Datos = Strings.Split(Registro, "----", -1, Microsoft.VisualBasic.CompareMethod.Binary);
+                    Proceso Proceso;
+                    Proceso = new Proceso(Datos[1]);
+                    Proceso.Nombre = Datos[0];
+                    P.Add(Proceso, null, null, null);
+                }
+            } finally {
+                Archivo.CerrarArchivo();
             }
-            Archivo.CerrarArchivo();
             return P;
         }
 
@@ -76,19 +79,23 @@ namespace AlphaMonitor {
             Archivo2 = new clsLectorEscritorArchivoTexto(Strings.Replace(Conversions.ToString(RutaArchivoEjecutar), ".txt", "2.txt", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary), false,true);
             string Registro;
             string[] Datos;
-            while (!(Archivo.FinArchivo())) {
-                Registro = Archivo.LeerLinea();
-                Datos = Strings.Split(Registro, "----", -1, Microsoft.VisualBasic.CompareMethod.Binary);
-                if ((Operators.CompareString(Datos[1], Path, false) != 0)) {
-                    // Only the first two fields are written back, so any extra "----" fields on
-                    // kept lines are dropped.
-                    Archivo2.EscribirLinea(Datos[0] + "----" + Datos[1]);
+            try {
+                while (!(Archivo.FinArchivo())) {
+                    Registro = Archivo.LeerLinea();
+                    Datos = Strings.Split(Registro, "----", -1, Microsoft.VisualBasic.CompareMethod.Binary);
+                    if ((Operators.CompareString(Datos[1], Path, false) != 0)) {
+                        // Only the first two fields are written back, so any extra "----" fields on
+                        // kept lines are dropped.
+                        Archivo2.EscribirLinea(Datos[0] + "----" + Datos[1]);
+                    }
                 }
+            } finally {
+                // Both files must be closed before they are reopened in reverse roles below,
+                // because the same two paths are used again, and also when a line without "----"
+                // ends the first pass.
+                Archivo.CerrarArchivo();
+                Archivo2.CerrarArchivo();
             }
-            // Both files must be closed before they are reopened in reverse roles below, because
-            // the same two paths are used again.
-            Archivo.CerrarArchivo();
-            Archivo2.CerrarArchivo();
             Archivo = new clsLectorEscritorArchivoTexto(Conversions.ToString(RutaArchivoEjecutar), false,true,true);
             Archivo2 = new clsLectorEscritorArchivoTexto(Strings.Replace(Conversions.ToString(RutaArchivoEjecutar), ".txt", "2.txt", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary), true,false);
             while (!(Archivo2.FinArchivo())) {

@@ -16,7 +16,7 @@ Public Class clsCriptografia
             AES.Key = hash
             AES.Mode = CipherMode.ECB
             Dim DESEncrypter As ICryptoTransform = AES.CreateEncryptor
-            Dim Buffer As Byte() = ASCIIEncoding.ASCII.GetBytes(input)
+            Dim Buffer As Byte() = Encoding.UTF8.GetBytes(input)
             encrypted = Convert.ToBase64String(DESEncrypter.TransformFinalBlock( _
             Buffer, 0, Buffer.Length))
             Return encrypted
@@ -39,7 +39,7 @@ Public Class clsCriptografia
             AES.Mode = CipherMode.ECB
             Dim DESDecrypter As ICryptoTransform = AES.CreateDecryptor
             Dim Buffer As Byte() = Convert.FromBase64String(input)
-            decrypted = ASCIIEncoding.ASCII.GetString(DESDecrypter.TransformFinalBlock( _
+            decrypted = Encoding.UTF8.GetString(DESDecrypter.TransformFinalBlock( _
             Buffer, 0, Buffer.Length))
             Return decrypted
         Catch ex As Exception

@@ -41,7 +41,7 @@ Public Class clsLectorEscritorArchivoTexto
         End If
 
         If Lectura = True Then
-            Me.Lector = New StreamReader(RutaArchivo)
+            Me.Lector = New StreamReader(New FileStream(RutaArchivo, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
         End If
     End Sub
 
@@ -52,7 +52,7 @@ Public Class clsLectorEscritorArchivoTexto
         End If
 
         If Lectura = True Then
-            Me.Lector = New StreamReader(RutaArchivo, Codificacion)
+            Me.Lector = New StreamReader(New FileStream(RutaArchivo, FileMode.Open, FileAccess.Read, FileShare.ReadWrite), Codificacion)
         End If
     End Sub
 
@@ -68,7 +68,7 @@ Public Class clsLectorEscritorArchivoTexto
         End If
 
         If Lectura = True Then
-            Me.Lector = New StreamReader(RutaArchivo)
+            Me.Lector = New StreamReader(New FileStream(RutaArchivo, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
         End If
     End Sub
 
@@ -76,22 +76,23 @@ Public Class clsLectorEscritorArchivoTexto
         Me.RutaArchivo = RutaArchivo
         If Escritura = True Then
             If Sobreescribir Then
-                Me.Escritor = New StreamWriter(RutaArchivo)
+                Me.Escritor = New StreamWriter(RutaArchivo, False, Codificacion)
             Else
-                Me.Escritor = New StreamWriter(RutaArchivo, True)
+                Me.Escritor = New StreamWriter(RutaArchivo, True, Codificacion)
             End If
 
         End If
 
         If Lectura = True Then
-            Me.Lector = New StreamReader(RutaArchivo, Codificacion)
+            Me.Lector = New StreamReader(New FileStream(RutaArchivo, FileMode.Open, FileAccess.Read, FileShare.ReadWrite), Codificacion)
         End If
     End Sub
 
     Function Leer(ByVal Desde As Integer, ByVal CantCaracteres As Integer) As String
-        Dim buffer As String = ""
-        Me.Lector.Read(buffer, Desde, CantCaracteres)
-        Return buffer
+        Dim buffer(CantCaracteres - 1) As Char
+        Me.Lector.BaseStream.Position = Desde
+        Me.Lector.DiscardBufferedData()
+        Return New String(buffer, 0, Me.Lector.Read(buffer, 0, CantCaracteres))
     End Function
 
 

@@ -96,6 +96,7 @@ Public Class clsLogs
         If Puntero < Texto.Length Then
 
         End If
+        ArchivoLOG.Close()
 
     End Sub
 

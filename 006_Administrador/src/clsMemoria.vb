@@ -31,7 +31,9 @@ Public Class clsMemoria
         For x As Integer = 1 To cant
             PE = Process.GetProcessesByName(ProcesosABorrar(x).NombreEjecutable)
             If Mem.EstaEnMemoria(ProcesosABorrar(x).NombreEjecutable) = True Then
-                PE(0).Kill()
+                For Each Instancia As Process In PE
+                    Instancia.Kill()
+                Next
                 ProcesosABorrar(x).EnMemoria = False
             End If
 

@@ -38,7 +38,7 @@ Public Class clsVersiones
 
             ArchivosLog = FSys.GetFiles(Path)
             For x = 0 To cant - 1
-                If FSys.GetFileInfo(ArchivosLog(x).ToString).Extension = Extension Then
+                If String.Equals(FSys.GetFileInfo(ArchivosLog(x).ToString).Extension, Extension, StringComparison.OrdinalIgnoreCase) Then
                     versionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(ArchivosLog(x).ToString)
                     ArchivoEncontrado = New Archivo
                     ArchivoEncontrado.Nombre = FSys.GetFileInfo(ArchivosLog(x).ToString).Name

@@ -87,10 +87,9 @@ Public Class frmAcciones
     End Sub
 
     Private Sub pictCarpeta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pictCarpeta.Click
-        OpenFileDialog1.ShowDialog()
-        ' The designer sets FileName to "OpenFileDialog1", so that text means no file has been
-        ' picked yet and the box keeps its current text.
-        If OpenFileDialog1.FileName <> "OpenFileDialog1" Then txtEjecutable.Text = OpenFileDialog1.FileName
+        ' The designer sets FileName to "OpenFileDialog1", so that text, like a cancelled dialog,
+        ' means no file has been picked and the box keeps its current text.
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK AndAlso OpenFileDialog1.FileName <> "OpenFileDialog1" Then txtEjecutable.Text = OpenFileDialog1.FileName
         txtEjecutable.Focus()
     End Sub
     ''' <summary>

@@ -88,8 +88,7 @@ Public Class frmLogs
 
     Private Sub pictBrowser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pictBrowser.Click
 
-        FolderBrowserDialog1.ShowDialog()
-        If FolderBrowserDialog1.SelectedPath <> "FolderBrowserDialog1" Then
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.OK AndAlso FolderBrowserDialog1.SelectedPath <> "FolderBrowserDialog1" Then
             txtRuta.Text = FolderBrowserDialog1.SelectedPath
         End If
 

@@ -107,15 +107,13 @@ Public Class frmModificar
 
     Private Sub pictCarpeta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pictCarpeta.Click
         If Tipo = "Carpetas" Then
-            FolderBrowserDialog1.ShowDialog()
-            If Not FolderBrowserDialog1.SelectedPath = "FolderBrowserDialog1" Then
+            If FolderBrowserDialog1.ShowDialog() = DialogResult.OK AndAlso Not FolderBrowserDialog1.SelectedPath = "FolderBrowserDialog1" Then
                 txtPath.Text = FolderBrowserDialog1.SelectedPath
             End If
         Else
-            OpenFileDialog1.ShowDialog()
-            ' The designer presets FileName to "OpenFileDialog1", so that value means no file was
-            ' chosen.
-            If Not OpenFileDialog1.FileName = "OpenFileDialog1" Then
+            ' The designer presets FileName to "OpenFileDialog1", so that value, like a cancelled
+            ' dialog, means no file was chosen.
+            If OpenFileDialog1.ShowDialog() = DialogResult.OK AndAlso Not OpenFileDialog1.FileName = "OpenFileDialog1" Then
                 txtPath.Text = OpenFileDialog1.FileName
             End If
         End If

@@ -60,11 +60,8 @@ Public Class frmNuevo
                 ' Name is resolved at run time on the sender, so only the path box reacts to
                 ' Enter.
                 If sender.name = "txtPath" Then
-                    ' Enter in the path box calls Configuracion.AgregarProcesoControlar directly,
-                    ' without the Tipo checks the Agregar button applies.
-                    Sistema.getInstancia.Configuracion.AgregarProcesoControlar(txtPath.Text)
-                    txtPath.Focus()
-                    ActualizarGrillaProcesosControlar()
+                    ' Enter in the path box does what the Agregar button does for this Tipo.
+                    btnAgregar.PerformClick()
                 End If
             Case Keys.Escape
                 Me.Close()
@@ -78,8 +75,9 @@ Public Class frmNuevo
     End Sub
     Private Sub pictCarpeta_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pictCarpeta.Click
         If Tipo = "Carpeta" Then
-            Me.FolderBrowserDialog1.ShowDialog()
-            txtPath.Text = Me.FolderBrowserDialog1.SelectedPath
+            If Me.FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
+                txtPath.Text = Me.FolderBrowserDialog1.SelectedPath
+            End If
         Else
             ' Clearing the name first means a cancelled dialog leaves txtPath unchanged.
             OpenFileDialog1.FileName = ""

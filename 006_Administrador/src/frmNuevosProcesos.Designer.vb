@@ -39,7 +39,7 @@ Partial Class frmNuevosProcesos
         Me.dtagridProcesos.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.clmNombre, Me.clmAgregar})
         Me.dtagridProcesos.Location = New System.Drawing.Point(12, 67)
         Me.dtagridProcesos.Name = "dtagridProcesos"
-        Me.dtagridProcesos.ReadOnly = True
+        Me.dtagridProcesos.ReadOnly = False
         Me.dtagridProcesos.RowHeadersVisible = False
         Me.dtagridProcesos.Size = New System.Drawing.Size(156, 255)
         Me.dtagridProcesos.TabIndex = 0
@@ -57,7 +57,7 @@ Partial Class frmNuevosProcesos
         '
         Me.clmAgregar.HeaderText = "Agregar"
         Me.clmAgregar.Name = "clmAgregar"
-        Me.clmAgregar.ReadOnly = True
+        Me.clmAgregar.ReadOnly = False
         Me.clmAgregar.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
         Me.clmAgregar.Width = 50
         '

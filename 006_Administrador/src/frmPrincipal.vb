@@ -73,7 +73,7 @@ Public Class frmPrincipal
     ''' KeyPreview is not set, so shortcuts work only on the controls listed here; a new focusable
     ''' control needs adding to this list to get them.
     ''' </summary>
-    Private Sub Controles_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown, txtBusquedaExe.KeyDown, txtRutaXml.KeyDown, txtRutaXml.KeyDown, dtaGridExe.KeyDown
+    Private Sub Controles_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown, txtBusquedaExe.KeyDown, txtRutaXml.KeyDown, dtaGridExe.KeyDown
         Select Case e.KeyCode
             ' End stops the whole program at once, from any control wired here, without raising
             ' the form's closing events.
@@ -206,8 +206,7 @@ Public Class frmPrincipal
 
         Try
             ' The timer is off while the grid refresh runs, so no tick starts during it. If the
-            ' refresh throws, the catch shows the message and the timer stays off, so polling
-            ' stops until something enables it again.
+            ' refresh throws, the catch shows the message and then turns the timer back on.
             Timer1.Enabled = False
             ActualizarEstadosGrillaExe()
             ' Mono repaints a row only when it is invalidated, not when its style changes.
@@ -215,7 +214,7 @@ Public Class frmPrincipal
             Timer1.Enabled = True
         Catch ex As Exception
             MsgBox(ex.Message)
-
+            Timer1.Enabled = True
         End Try
     End Sub
 
@@ -264,20 +263,18 @@ Public Class frmPrincipal
     End Sub
 
     Private Sub PictBrowser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pictBrowser.Click
-        OpenFileDialog1.ShowDialog()
-        ' The designer sets FileName to "OpenFileDialog1", so that value is taken as no file
-        ' picked.
-        If OpenFileDialog1.FileName <> "OpenFileDialog1" Then txtRutaXml.Text = OpenFileDialog1.FileName
+        ' The designer sets FileName to "OpenFileDialog1", so that value, like a cancelled dialog,
+        ' is taken as no file picked.
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK AndAlso OpenFileDialog1.FileName <> "OpenFileDialog1" Then txtRutaXml.Text = OpenFileDialog1.FileName
     End Sub
 
     Private Sub pictModificar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pictModificar.Click
         If dtaGridExe.SelectedRows.Count > 0 Then
-            ' Show runs frmModificar's Load before these assignments on its first display, so Load
-            ' sees the previous values of Tipo, Collection and Grilla.
-            frmModificar.Show()
+            ' Tipo, Collection and Grilla are set before Show, so frmModificar's Load sees them.
             frmModificar.Tipo = "Controlar"
             frmModificar.Collection = Sistema.getInstancia.ObtenerProcesosAControlar
             frmModificar.Grilla = dtaGridExe
+            frmModificar.Show()
         End If
 
     End Sub

@@ -67,7 +67,7 @@ Public Class frmSistemas
 
         ' Keeps an open path window in step with the grid as the selection moves.
         If frmRuta.Visible = True Then
-            frmRuta.txtRuta.Text = dtagridSistemas.SelectedRows(0).Tag
+            frmRuta.txtRuta.Text = dtagridSistemas.Rows(e.RowIndex).Tag
         End If
 
     End Sub

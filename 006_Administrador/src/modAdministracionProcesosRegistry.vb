@@ -48,7 +48,7 @@ Module modAdministracionProcesosRegistry
                 With My.Computer.FileSystem
                     ' The process name is the file name without its extension, e.g.
                     ' "C:\Apps\prog.exe" gives "prog".
-                    NombreProceso = Replace(.GetName(Path), .GetFileInfo(Path).Extension, "")
+                    NombreProceso = System.IO.Path.GetFileNameWithoutExtension(Path)
                 End With
                 Registro.AgregarValor(NombreProceso, Path, "Ejecutar")
             End With
@@ -132,6 +132,7 @@ Module modAdministracionProcesosRegistry
                 End If
             Next
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Public Sub ModificarCarpetaAControlarRegistry(ByVal Path As String, ByVal NuevoPath As String)

@@ -47,10 +47,16 @@ Public Module Comun
         Return True
     End Function
 
-    ''' <summary>Runs a service as the README does; returns its log file, emptied first.</summary>
+    ''' <summary>
+    ''' Runs a service as the README does; returns its log file, emptied first. Mono's event log is
+    ''' kept in files under the tests' folder, and another program has left an entry there.
+    ''' </summary>
     Public Function IniciarServicio(ByVal Programa As String, ByVal Nombre As String) As String
         Dim Registro As String = Path.ChangeExtension(Programa, ".log")
         File.Delete(Registro)
+        Environment.SetEnvironmentVariable("MONO_EVENTLOG_TYPE", "local:" & Carpeta & "/eventos")
+        If Not EventLog.SourceExists("OtroPrograma") Then EventLog.CreateEventSource("OtroPrograma", "Application")
+        EventLog.WriteEntry("OtroPrograma", "Entrada de otro programa")
         Dim Inicio As New ProcessStartInfo("mono-service", "-l:/tmp/" & Nombre & ".lock -n:" & Nombre & " " & Programa)
         Inicio.UseShellExecute = False
         Inicio.EnvironmentVariables.Remove("DISPLAY")
@@ -73,6 +79,10 @@ Public Module Comun
             End If
         Next
     End Sub
+
+    Public Function EntradasDeOtroPrograma() As Integer
+        Return New EventLog("Application").Entries.Cast(Of EventLogEntry).Count(Function(Entrada) Entrada.Source = "OtroPrograma")
+    End Function
 
     Public Sub Senal(ByVal Nombre As String, ByVal Cual As String)
         If File.Exists("/tmp/" & Nombre & ".lock") Then Process.Start("kill", "-" & Cual & " " & File.ReadAllText("/tmp/" & Nombre & ".lock").Trim()).WaitForExit()

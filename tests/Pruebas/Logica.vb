@@ -77,6 +77,7 @@ Public Class Logica
         Assert.Equal("", Leida.Acciones.Eliminacion)
         Registro.ModificarCarpeta("entrada", Carpeta, "renombrada")
         Assert.Equal("renombrada", My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\AlphaMonitor\Carpetas").GetValueNames()(0))
+        Assert.Equal(A, Registro.ObtenerCarpetasAControlar(1).Acciones.Ejecutable)
         Registro.BorrarCarpeta("renombrada")
         Assert.Equal(0, Registro.ObtenerCarpetasAControlar.Count)
     End Sub
@@ -111,6 +112,29 @@ Public Class Logica
         Finally
             Environment.SetEnvironmentVariable("DISPLAY", Pantalla)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub CriptografiaDevuelveElTextoConAcentos()
+        For Each Cripto As Object In {New AlphaMonitor.clsCriptografia, New AlphaMonitorLogica.clsCriptografia, New Administrador.clsCriptografia}
+            Assert.Equal("contraseña", Cripto.AES_Decrypt(Cripto.AES_Encrypt("contraseña", "clave"), "clave"))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub LectorEscritorEscribeEnSuCodificacionYLeeDesdeUnaPosicion()
+        Dim Ruta As String = Carpeta & "/lector.txt"
+        Directory.CreateDirectory(Carpeta)
+        For Each Clase As Type In {GetType(AlphaMonitor.clsLectorEscritorArchivoTexto), GetType(AlphaMonitorLogica.clsLectorEscritorArchivoTexto), GetType(Administrador.clsLectorEscritorArchivoTexto)}
+            Dim Escritor As Object = Activator.CreateInstance(Clase, Ruta, False, True, True, Text.Encoding.Unicode)
+            Escritor.EscribirLinea("año")
+            Escritor.GuardarArchivo()
+            Assert.StartsWith("año", File.ReadAllText(Ruta, Text.Encoding.Unicode))
+            File.WriteAllText(Ruta, "abcdef")
+            Dim Lector As Object = Activator.CreateInstance(Clase, Ruta, True, False)
+            Assert.Equal("cde", Lector.Leer(2, 3))
+            Lector.CerrarArchivo()
+        Next
     End Sub
 
     <Fact>

@@ -70,9 +70,13 @@ Public Class Principal
 
     <Fact>
     Public Sub BorraUnProgramaConSuprYConSuIconoQueLoDetiene()
+        EscribirConfiguracion(Entrada(A) & Entrada(B) & Entrada(Carpeta & "/adm_borrado"))
         Process.Start(B)
         EnPantalla(Sub()
                        Abrir()
+                       Seleccionar(Grilla, "adm_borrado")
+                       Tecla(Grilla, Keys.Delete)
+                       Assert.Equal({"adm_a", "adm_b"}, Nombres(Grilla))
                        Seleccionar(Grilla, "adm_a")
                        Tecla(Grilla, Keys.Delete)
                        Assert.Equal({"adm_b"}, Nombres(Grilla))
@@ -94,7 +98,7 @@ Public Class Principal
                    End Sub)
         Assert.False(Corre("adm_a"))
         Assert.True(Corre("adm_b"))
-        Process.Start(A)
+        Process.Start(A) : Process.Start(A)
         EnPantalla(Sub() Clic(Formas.frmPrincipal.pictKillAll))
         Assert.False(Corre("adm_a") Or Corre("adm_b"))
     End Sub
@@ -181,8 +185,9 @@ Public Class Principal
                        Dim Condiciones As DataGridView = Formas.frmCondicionesEjecucion.dtagridCondiciones
                        Tecla(Condiciones, Keys.Insert)
                        Formas.frmNuevo.txtPath.Text = B
-                       Formas.frmNuevo.btnAgregar.PerformClick()
+                       Tecla(Formas.frmNuevo.txtPath, Keys.Enter)
                        Assert.Equal({"adm_b"}, Nombres(Condiciones))
+                       Assert.Equal({"adm_a", "adm_b"}, Nombres(Grilla))
                        Assert.Equal("Ejecutar", Condiciones.Rows(0).Cells(1).Value)
 
                        Seleccionar(Condiciones, "adm_b")

@@ -53,6 +53,10 @@ Public Class Registro
                        Seleccionar(Grilla, "reg_a")
                        Clic(Formas.frmSistemas.pictRuta)
                        Assert.Equal(A, Formas.frmRuta.txtRuta.Text)
+                       Grilla.ClearSelection()
+                       Grilla.CurrentCell = Grilla.Rows(1 - Grilla.CurrentRow.Index).Cells(0)
+                       Assert.Equal(Grilla.CurrentRow.Tag, Formas.frmRuta.txtRuta.Text)
+                       Seleccionar(Grilla, "reg_a")
                        Tecla(Formas.frmRuta.txtRuta, Keys.Escape)
                        Tecla(Grilla, Keys.Delete)
                        Assert.Equal({"reg_b"}, Nombres(Grilla))
@@ -68,12 +72,21 @@ Public Class Registro
                        Administrador.modAdministracionProcesosRegistry.AgregarProcesoInstaladoRegistry(B)
                        Administrador.modAdministracionProcesosRegistry.AgregarProcesoInstaladoRegistry(C)
                        Tecla(Formas.frmPrincipal.dtaGridExe, Keys.F7)
-                       Assert.Equal({"reg_b", "reg_c"}, Nombres(Formas.frmNuevosProcesos.dtagridProcesos).OrderBy(Function(N) N))
+                       Dim Procesos As DataGridView = Formas.frmNuevosProcesos.dtagridProcesos
+                       Assert.Equal({"reg_b", "reg_c"}, Nombres(Procesos).OrderBy(Function(N) N))
+                       ' reg_c's box is unchecked with the space bar, and the focus then moves to Agregar.
+                       Procesos.Focus()
+                       Procesos.CurrentCell = Procesos.Rows(Nombres(Procesos).IndexOf("reg_c")).Cells(1)
+                       For Each Evento As String In {"OnKeyDown", "OnKeyUp"}
+                           GetType(Control).GetMethod(Evento, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Procesos, {New KeyEventArgs(Keys.Space)})
+                       Next
+                       Formas.frmNuevosProcesos.btnAgregar.Focus()
                        Formas.frmNuevosProcesos.btnAgregar.PerformClick()
-                       Assert.Empty(Nombres(Formas.frmNuevosProcesos.dtagridProcesos))
-                       Assert.Equal({"reg_a", "reg_b", "reg_c"}, Nombres(Formas.frmPrincipal.dtaGridExe).OrderBy(Function(N) N))
+                       Assert.Equal({"reg_c"}, Nombres(Procesos))
+                       Assert.Equal({"reg_a", "reg_b"}, Nombres(Formas.frmPrincipal.dtaGridExe).OrderBy(Function(N) N))
                    End Sub)
-        Assert.Contains("Ubicacion=""" & C & """", File.ReadAllText(RutaConfiguracion))
+        Assert.Contains("Ubicacion=""" & B & """", File.ReadAllText(RutaConfiguracion))
+        Assert.DoesNotContain("Ubicacion=""" & C & """", File.ReadAllText(RutaConfiguracion))
     End Sub
 
     <Fact>
@@ -126,6 +139,8 @@ Public Class Registro
                        Formas.frmModificar.btnModificar.PerformClick()
                        Assert.Equal({"salida"}, Nombres(Grilla))
                        Assert.Equal(Salida, Valor("Carpetas", "salida"))
+                       Assert.Equal(A, Valor("Carpetas\salida", "Ejecutable"))
+                       Assert.Null(Valor("Carpetas\entrada", "Ejecutable"))
 
                        Seleccionar(Grilla, "salida")
                        Tecla(Grilla, Keys.Delete)
@@ -138,7 +153,7 @@ Public Class Registro
     Public Sub UnaCarpetaControladaIniciaElProgramaDeSuAccion()
         EnPantalla(Sub()
                        Abrir()
-                       Administrador.modAdministracionProcesosRegistry.AgregarCarpetaAControlarRegistry(Entrada, New AlphaMonitor.Accion With {.Ejecutable = A, .Archivos = "*.*", .Eliminacion = "*.*"})
+                       Administrador.modAdministracionProcesosRegistry.AgregarCarpetaAControlarRegistry(Entrada, New AlphaMonitor.Accion With {.Ejecutable = A, .Parametros = "--entrada", .Archivos = "*.*", .Eliminacion = "*.*"})
                        Clic(Formas.frmPrincipal.pictControlCarpetas)
                    End Sub)
         File.WriteAllText(Entrada & "/nuevo.txt", "x")
@@ -146,6 +161,7 @@ Public Class Registro
         Assert.False(Corre("reg_a"))
         File.Delete(Entrada & "/nuevo.txt")
         Assert.True(Esperar(Function() Corre("reg_a")))
+        Assert.Contains("--entrada", File.ReadAllText("/proc/" & Process.GetProcessesByName("reg_a")(0).Id & "/cmdline"))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -44,6 +44,7 @@ Public Class Servicios
         Senal("AlphaMonitor", "TERM")
         Assert.True(Esperar(Function() Not File.Exists("/tmp/AlphaMonitor.lock")))
         Assert.Contains("Servicio Detenido", Leer(Registro))
+        Assert.NotEqual(0, EntradasDeOtroPrograma())
     End Sub
 
     <Fact>
@@ -55,6 +56,7 @@ Public Class Servicios
         Assert.True(Esperar(Function() Corre("serv_a"), 15))
         Senal("Service1", "TERM")
         Assert.True(Esperar(Function() Not File.Exists("/tmp/Service1.lock")))
+        Assert.NotEqual(0, EntradasDeOtroPrograma())
     End Sub
 
     <Fact>
@@ -72,6 +74,15 @@ Public Class Servicios
         Servicio.DetenerServicio()
         Assert.Equal("Detenido", Servicio.Estado)
         Assert.False(File.Exists("/tmp/AlphaMonitor.lock"))
+    End Sub
+
+    <Fact>
+    Public Sub ServicioDejaDeEsperarAUnServicioQueNoLlegaAIniciarse()
+        File.Copy(Path.Combine(Bin, "Pruebas.dll"), Path.Combine(Bin, "Falla.exe"), True)
+        Dim Servicios As Object() = {New AlphaMonitor.Servicio("Falla", ""), New ServicioSystem.Servicio("Falla", "")}
+        Dim Inicios As Threading.Tasks.Task() = Servicios.Select(Function(S) Threading.Tasks.Task.Run(Sub() S.IniciarServicio())).ToArray()
+        Assert.True(Threading.Tasks.Task.WaitAll(Inicios, 60000))
+        Assert.All(Servicios, Sub(S) Assert.Equal("Detenido", S.Estado))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -1,6 +1,7 @@
 using System;
 using System.Diagnostics;
 using System.IO;
+using System.Linq;
 using System.Threading;
 using Xunit;
 
@@ -76,6 +77,10 @@ namespace PruebasCS
             int PidE = Process.Start(Carpeta + "/cs_e").Id;
             string Registro = Path.Combine(Bin, "AlphaMonitor.log");
             File.Delete(Registro);
+            // Mono's event log is kept in files under the tests' folder, and another program has left an entry there.
+            Environment.SetEnvironmentVariable("MONO_EVENTLOG_TYPE", "local:" + Carpeta + "/eventos");
+            if (!EventLog.SourceExists("OtroPrograma")) EventLog.CreateEventSource("OtroPrograma", "Application");
+            EventLog.WriteEntry("OtroPrograma", "Entrada de otro programa");
             var Inicio = new ProcessStartInfo("mono-service", "-l:/tmp/AlphaMonitorCS.lock -n:AlphaMonitor " + Path.Combine(Bin, "AlphaMonitor.exe")) { UseShellExecute = false };
             Inicio.EnvironmentVariables.Remove("DISPLAY");
             Process.Start(Inicio).WaitForExit();
@@ -96,6 +101,7 @@ namespace PruebasCS
             Senal("TERM");
             Assert.True(Esperar(() => !File.Exists("/tmp/AlphaMonitorCS.lock")));
             Assert.Contains("Servicio Detenido", Leer(Registro));
+            Assert.Contains(new EventLog("Application").Entries.Cast<EventLogEntry>(), Entrada => Entrada.Source == "OtroPrograma");
         }
 
         public void Dispose()
