@@ -206,7 +206,8 @@ Public Class frmPrincipal
 
         Try
             ' The timer is off while the grid refresh runs, so no tick starts during it. If the
-            ' refresh throws, the catch shows the message and then turns the timer back on.
+            ' refresh throws, the catch shows the message and the timer stays off, so polling
+            ' stops until something enables it again.
             Timer1.Enabled = False
             ActualizarEstadosGrillaExe()
             ' Mono repaints a row only when it is invalidated, not when its style changes.
@@ -214,7 +215,7 @@ Public Class frmPrincipal
             Timer1.Enabled = True
         Catch ex As Exception
             MsgBox(ex.Message)
-            Timer1.Enabled = True
+
         End Try
     End Sub
 

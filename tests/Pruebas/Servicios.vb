@@ -80,8 +80,9 @@ Public Class Servicios
     Public Sub ServicioDejaDeEsperarAUnServicioQueNoLlegaAIniciarse()
         File.Copy(Path.Combine(Bin, "Pruebas.dll"), Path.Combine(Bin, "Falla.exe"), True)
         Dim Servicios As Object() = {New AlphaMonitor.Servicio("Falla", ""), New ServicioSystem.Servicio("Falla", "")}
-        Dim Inicios As Threading.Tasks.Task() = Servicios.Select(Function(S) Threading.Tasks.Task.Run(Sub() S.IniciarServicio())).ToArray()
-        Assert.True(Threading.Tasks.Task.WaitAll(Inicios, 60000))
+        Dim Inicios As List(Of Threading.Thread) = Servicios.Select(Function(S) New Threading.Thread(Sub() S.IniciarServicio()) With {.IsBackground = True}).ToList()
+        Inicios.ForEach(Sub(Inicio) Inicio.Start())
+        Assert.All(Inicios, Sub(Inicio) Assert.True(Inicio.Join(60000)))
         Assert.All(Servicios, Sub(S) Assert.Equal("Detenido", S.Estado))
     End Sub
 
