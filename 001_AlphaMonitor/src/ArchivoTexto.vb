@@ -47,11 +47,9 @@ Public Class ArchivoTexto
     Public Sub AgregarProcesoControlar(ByVal Path As String)
 
         Dim Lector As New clsLectorEscritorArchivoTexto(RutaArchivoEjecutar, False, True, False)
-        Dim sysFichero As Microsoft.VisualBasic.MyServices.FileSystemProxy = My.Computer.FileSystem
         ' Name is the file name without its last extension: "x.exe.tool.exe" gives "x.exe.tool".
         Dim Nombre As String = System.IO.Path.GetFileNameWithoutExtension(Path)
         Lector.EscribirLinea(Nombre & "----" & Path)
-        sysFichero = Nothing
         Lector.CerrarArchivo()
 
     End Sub

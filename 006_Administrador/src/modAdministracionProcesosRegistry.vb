@@ -45,11 +45,9 @@ Module modAdministracionProcesosRegistry
         Try
             Dim Registro As New Registry
             With My.Computer.Registry
-                With My.Computer.FileSystem
-                    ' The process name is the file name without its extension, e.g.
-                    ' "C:\Apps\prog.exe" gives "prog".
-                    NombreProceso = System.IO.Path.GetFileNameWithoutExtension(Path)
-                End With
+                ' The process name is the file name without its extension, e.g.
+                ' "C:\Apps\prog.exe" gives "prog".
+                NombreProceso = System.IO.Path.GetFileNameWithoutExtension(Path)
                 Registro.AgregarValor(NombreProceso, Path, "Ejecutar")
             End With
             ' The main grid is rebuilt so the new entry shows up with its running state.
