@@ -133,14 +133,13 @@ Public Class AlphaMonitor
             Next
 
             Log.getLog.Info("-----------------------------------------------")
-            Ficheros = Nothing
 
         Catch ex As Exception
 
             ' Every exception is caught and only logged, so a failing pass neither stops the timer
             ' nor ends the process.
-            Dim Trar As New System.Diagnostics.StackTrace(ex)
-            Log.getLog.Info(ex.Message & " - Linea: " & Trar.GetFrame(0).GetFileLineNumber)
+            Dim Traza As New System.Diagnostics.StackTrace(ex)
+            Log.getLog.Info(ex.Message & " - Linea: " & Traza.GetFrame(0).GetFileLineNumber)
 
         End Try
 

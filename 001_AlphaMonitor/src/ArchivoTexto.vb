@@ -117,7 +117,6 @@ Public Class ArchivoTexto
         Dim sysFichero As Microsoft.VisualBasic.MyServices.FileSystemProxy = My.Computer.FileSystem
         Dim Nombre As String = Replace(sysFichero.GetName(Path), sysFichero.GetFileInfo(Path).Extension, "")
         Lector.EscribirLinea(Nombre & "----" & Path)
-        sysFichero = Nothing
         Lector.CerrarArchivo()
 
     End Sub
@@ -177,7 +176,6 @@ Public Class ArchivoTexto
         ' "C:\v1.2" yields ".2" and the name "v1".
         Dim Nombre As String = Replace(sysFichero.GetName(Path), sysFichero.GetFileInfo(Path).Extension, "")
         Lector.EscribirLinea(Nombre & "----" & Path)
-        sysFichero = Nothing
         Lector.CerrarArchivo()
 
     End Sub

@@ -84,7 +84,6 @@ Public Class XML
             ' service is still started again.
             MsgBox("El Archivo : " & Path & "no existe")
         End If
-        Archivo = Nothing
         Sistema.getInstancia.IniciarServicio()
     End Sub
 
@@ -107,7 +106,6 @@ Public Class XML
             Nodo.ParentNode.RemoveChild(Nodo)
         End If
         XML.Save(RutaXML)
-        Archivo = Nothing
         Sistema.getInstancia.IniciarServicio()
     End Sub
 
@@ -189,7 +187,6 @@ Public Class XML
         Else
             MsgBox("El Archivo : " & Path & "no existe")
         End If
-        Archivo = Nothing
         Sistema.getInstancia.IniciarServicio()
     End Sub
 
@@ -215,7 +212,6 @@ Public Class XML
             Next
         End If
         XML.Save(RutaXML)
-        Archivo = Nothing
         Sistema.getInstancia.IniciarServicio()
     End Sub
 
@@ -247,15 +243,13 @@ Public Class XML
     ''' throws.
     ''' </summary>
     Public Function ObtenerUsuario() As Usuario
-        Dim ListaInstalados As XmlNode
+        Dim NodoPermiso As XmlNode
         Dim XML As New XmlDocument
-        Dim Instalados As Collection
         Dim UsuarioAdministrador As Usuario
-        Instalados = New Collection
         XML.Load(RutaXML)
-        ListaInstalados = XML.SelectSingleNode("/doc/Permiso")
+        NodoPermiso = XML.SelectSingleNode("/doc/Permiso")
         UsuarioAdministrador = New Usuario
-        Dim Node As XmlNode = ListaInstalados.ChildNodes.Item(0)
+        Dim Node As XmlNode = NodoPermiso.ChildNodes.Item(0)
         UsuarioAdministrador.Nombre = Node.Attributes("Nombre").Value
         UsuarioAdministrador.Contraseña = Node.Attributes("Contraseña").Value
         UsuarioAdministrador.Dominio = Node.Attributes("Dominio").Value

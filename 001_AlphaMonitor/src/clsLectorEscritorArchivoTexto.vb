@@ -165,12 +165,12 @@ Public Class clsLectorEscritorArchivoTexto
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function Leer(ByVal Desde As Integer, ByVal CantCaracteres As Integer) As String
-        Dim Total(CantCaracteres - 1) As Char
+        Dim Buffer(CantCaracteres - 1) As Char
 
         ' Desde is a byte position in the file; the reader's buffer is dropped after moving.
         Lector.BaseStream.Position = Desde
         Lector.DiscardBufferedData()
-        Return New String(Total, 0, Lector.Read(Total, 0, CantCaracteres))
+        Return New String(Buffer, 0, Lector.Read(Buffer, 0, CantCaracteres))
     End Function
 
     ''' <summary>
@@ -179,8 +179,6 @@ Public Class clsLectorEscritorArchivoTexto
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function LeerTodo() As String
-        Dim Total As String = ""
-
         ' Returns the rest of the stream from the current position, or an empty string once at the
         ' end.
         Return Lector.ReadToEnd
