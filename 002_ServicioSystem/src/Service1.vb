@@ -125,7 +125,6 @@ Public Class Service1
                 End If
             Next
             getLog.Info("-----------------------------------------------")
-            archivos = Nothing
 
             ' Its own Try keeps a failure here out of the error log. IniciarServicio waits for
             ' Running, so this pass does not end until the companion service starts.
