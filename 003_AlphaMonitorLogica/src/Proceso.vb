@@ -78,7 +78,6 @@ Public Class Proceso
     Private Sub ObtenerNombreEjecutable()
         Dim FS = My.Computer.FileSystem
         c_NombreEjecutable = Replace(FS.GetName(c_Path), FS.GetFileInfo(c_Path).Extension, "")
-        FS = Nothing
     End Sub
 
 End Class

@@ -88,7 +88,6 @@ Public Class XML
             MsgBox("El Archivo : " & Path & "no existe")
         End If
 
-        FS = Nothing
 
     End Sub
 
@@ -110,7 +109,6 @@ Public Class XML
 
         Documento.Save(RutaXML)
 
-        FS = Nothing
 
     End Sub
 
@@ -199,7 +197,6 @@ Public Class XML
             MsgBox("El Archivo : " & Path & "no existe")
         End If
 
-        FS = Nothing
 
     End Sub
 
@@ -227,7 +224,6 @@ Public Class XML
 
         Documento.Save(RutaXML)
 
-        FS = Nothing
     End Sub
 
     Public Sub GuardarUsuario(ByVal Usuario As Usuario)
@@ -253,7 +249,6 @@ Public Class XML
 
     Public Function ObtenerUsuario() As Usuario
         Dim Documento As New XmlDocument
-        Dim UsuarioLista As New Collection
         Dim NodoUsuario As XmlNode
         Documento.Load(RutaXML)
         Dim Nodo As XmlNode

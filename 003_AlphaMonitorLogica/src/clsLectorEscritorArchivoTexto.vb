@@ -121,7 +121,6 @@ Public Class clsLectorEscritorArchivoTexto
 
 
     Public Function LeerTodo() As String
-        Dim str As String = ""
         Return Lector.ReadToEnd
     End Function
 

@@ -68,7 +68,6 @@ Public Class clsVersiones
         Else
             MsgBox("El directorio: " & Path & " No existe")
         End If
-        FS = Nothing
 
     End Sub
 
@@ -87,7 +86,6 @@ Public Class clsVersiones
         For J As Integer = 0 To (I - 1)
             Call BuscarArchivosSubCarpetas(Extension, Carpetas(J))
         Next
-        FS = Nothing
     End Sub
 
     ''' <summary>
@@ -95,7 +93,6 @@ Public Class clsVersiones
     ''' </summary>
     ''' <returns>Versión del Archivo</returns>
     Public Function ObtenerVersion(ByVal Path As String) As String
-        Dim FS = My.Computer.FileSystem
         If My.Computer.FileSystem.FileExists(Path) Then
             Dim VinfProceso As FileVersionInfo = FileVersionInfo.GetVersionInfo(Path)
             Return VinfProceso.FileVersion
