@@ -120,8 +120,7 @@ namespace EjecucionProceso
             // Strips the extension text from the file name, starting at its first match, so
             // "C:\apps\tool.exe" gives "tool". Replace removes every match, which means
             // "a.exe.exe" would come out as "a".
-            c_NombreEjecutable = Strings.Replace(FileSystem.GetName(c_Path), FileSystem.GetFileInfo(c_Path).Extension, "", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary);
-            FileSystem = null;
+            c_NombreEjecutable = Strings.Replace(FileSystem.GetName(c_Path), FileSystem.GetFileInfo(c_Path).Extension, "");
         }
     }
 

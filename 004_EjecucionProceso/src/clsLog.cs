@@ -55,12 +55,11 @@ namespace EjecucionProceso
             Microsoft.VisualBasic.Devices.Clock Clock = My.MyProject.Computer.Clock;
             // The file is named by the local day-month-year without zero padding, for example
             // 5-3-2024.txt, so each day gets its own file. Ruta must not end with a backslash.
-            Writer = new StreamWriter(Ruta + @"\" + Conversions.ToString(Clock.LocalTime.Day) + "-" + Conversions.ToString(Clock.LocalTime.Month) + "-" + Conversions.ToString(Clock.LocalTime.Year) + ".txt", true);
+            Writer = new StreamWriter(Ruta + @"\" + Clock.LocalTime.Day + "-" + Clock.LocalTime.Month + "-" + Clock.LocalTime.Year + ".txt", true);
             // Opening, writing and closing on every call flushes each line at once, at the cost of
             // reopening the file each time.
             Writer.WriteLine(Conversions.ToString(Clock.LocalTime) + " - " + Linea);
             Writer.Close();
-            Clock = null;
         }
         #endregion
 
