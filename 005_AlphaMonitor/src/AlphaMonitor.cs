@@ -69,11 +69,9 @@ namespace AlphaMonitor {
             Microsoft.VisualBasic.Collection Carpetas;
             Procesos = Sistema.getInstancia().ObtenerProcesosAControlar();
             Carpetas = Sistema.getInstancia().ObtenerCarpetasControlar();
-            Proceso P;
             Microsoft.VisualBasic.MyServices.FileSystemProxy FileIO = My.MyProject.Computer.FileSystem;
             Sistema.getInstancia().EscribirLog("------------ Ejecución de Procesos ------------");
-            foreach (Proceso P_loopVariable in Procesos) {
-                P = P_loopVariable;
+            foreach (Proceso P in Procesos) {
                 if (!Sistema.getInstancia().EstaEnMemoria(P.Nombre)) {
                     if (FileIO.FileExists(P.Path)) {
                         // EjecutarProceso returns an object. Conversions.ToBoolean applies Visual
@@ -92,7 +90,6 @@ namespace AlphaMonitor {
                 }
             }
             Sistema.getInstancia().EscribirLog("-----------------------------------------------");
-            FileIO = null;
         }
     }
 }
