@@ -12,16 +12,13 @@ namespace AlphaMonitor {
         public ArchivoTexto() {
         }
 
-        /// <summary>
-        /// Typed as object, so every caller converts it with Conversions.ToString.
-        /// </summary>
-        public object RutaArchivoEjecutar {
+        public string RutaArchivoEjecutar {
             get { return System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles) + "\\Velvanor\\AlphaMonitor\\ProcesosEjecutar.txt"; }
         }
-        public object RutaArchivoInstalados {
+        public string RutaArchivoInstalados {
             get { return System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles) + "\\Velvanor\\AlphaMonitor\\ProcesosInstalados.txt"; }
         }
-        public object RutaArchivoCarpetas {
+        public string RutaArchivoCarpetas {
             get { return System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles) + "\\Velvanor\\AlphaMonitor\\CarpetasControlar.txt"; }
         }
 
@@ -32,18 +29,18 @@ namespace AlphaMonitor {
         /// </summary>
         public Microsoft.VisualBasic.Collection ObtenerProcesosAControlar() {
             clsLectorEscritorArchivoTexto Archivo;
-            Archivo = new clsLectorEscritorArchivoTexto(Conversions.ToString(RutaArchivoEjecutar), true,false,false);
+            Archivo = new clsLectorEscritorArchivoTexto(RutaArchivoEjecutar, true,false,false);
             string Registro;
             string[] Datos;
             Microsoft.VisualBasic.Collection P = new Microsoft.VisualBasic.Collection();
             try {
                 while (!(Archivo.FinArchivo())) {
                     Registro = Archivo.LeerLinea();
-                    Datos = Strings.Split(Registro, "----", -1, Microsoft.VisualBasic.CompareMethod.Binary);
+                    Datos = Strings.Split(Registro, "----");
                     Proceso Proceso;
                     Proceso = new Proceso(Datos[1]);
                     Proceso.Nombre = Datos[0];
-                    P.Add(Proceso, null, null, null);
+                    P.Add(Proceso);
                 }
             } finally {
                 Archivo.CerrarArchivo();
@@ -53,14 +50,13 @@ namespace AlphaMonitor {
 
         public void AgregarProcesoControlar(string Path) {
             clsLectorEscritorArchivoTexto Archivo;
-            Archivo = new clsLectorEscritorArchivoTexto(Conversions.ToString(RutaArchivoEjecutar), false,true,false);
+            Archivo = new clsLectorEscritorArchivoTexto(RutaArchivoEjecutar, false,true,false);
             string Nombre;
             Microsoft.VisualBasic.MyServices.FileSystemProxy FileIO = My.MyProject.Computer.FileSystem;
             // The name is the file name with its extension text removed everywhere it appears,
             // e.g. "C:\x\app.exe" is stored as "app----C:\x\app.exe".
-            Nombre = Strings.Replace(FileIO.GetName(Path), FileIO.GetFileInfo(Path).Extension, "", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary);
+            Nombre = Strings.Replace(FileIO.GetName(Path), FileIO.GetFileInfo(Path).Extension, "");
             Archivo.EscribirLinea(Nombre + "----" + Path);
-            FileIO = null;
             Archivo.CerrarArchivo();
         }
 
@@ -72,17 +68,17 @@ namespace AlphaMonitor {
         /// </summary>
         public void BorrarProcesoControlar(string Path) {
             clsLectorEscritorArchivoTexto Archivo;
-            Archivo = new clsLectorEscritorArchivoTexto(Conversions.ToString(RutaArchivoEjecutar), true,false,false);
+            Archivo = new clsLectorEscritorArchivoTexto(RutaArchivoEjecutar, true,false,false);
             clsLectorEscritorArchivoTexto Archivo2;
             // The temp name replaces every ".txt" in the path with "2.txt", e.g.
             // ProcesosEjecutar.txt becomes ProcesosEjecutar2.txt.
-            Archivo2 = new clsLectorEscritorArchivoTexto(Strings.Replace(Conversions.ToString(RutaArchivoEjecutar), ".txt", "2.txt", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary), false,true);
+            Archivo2 = new clsLectorEscritorArchivoTexto(Strings.Replace(RutaArchivoEjecutar, ".txt", "2.txt"), false,true);
             string Registro;
             string[] Datos;
             try {
                 while (!(Archivo.FinArchivo())) {
                     Registro = Archivo.LeerLinea();
-                    Datos = Strings.Split(Registro, "----", -1, Microsoft.VisualBasic.CompareMethod.Binary);
+                    Datos = Strings.Split(Registro, "----");
                     if ((Operators.CompareString(Datos[1], Path, false) != 0)) {
                         // Only the first two fields are written back, so any extra "----" fields on
                         // kept lines are dropped.
@@ -96,14 +92,14 @@ namespace AlphaMonitor {
                 Archivo.CerrarArchivo();
                 Archivo2.CerrarArchivo();
             }
-            Archivo = new clsLectorEscritorArchivoTexto(Conversions.ToString(RutaArchivoEjecutar), false,true,true);
-            Archivo2 = new clsLectorEscritorArchivoTexto(Strings.Replace(Conversions.ToString(RutaArchivoEjecutar), ".txt", "2.txt", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary), true,false);
+            Archivo = new clsLectorEscritorArchivoTexto(RutaArchivoEjecutar, false,true,true);
+            Archivo2 = new clsLectorEscritorArchivoTexto(Strings.Replace(RutaArchivoEjecutar, ".txt", "2.txt"), true,false);
             while (!(Archivo2.FinArchivo())) {
                 Archivo.EscribirLinea(Archivo2.LeerLinea());
             }
             Archivo.CerrarArchivo();
             Archivo2.CerrarArchivo();
-            System.IO.File.Delete(Strings.Replace(Conversions.ToString(RutaArchivoEjecutar), ".txt", "2.txt", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary));
+            System.IO.File.Delete(Strings.Replace(RutaArchivoEjecutar, ".txt", "2.txt"));
         }
 
         /// <summary>
@@ -112,17 +108,17 @@ namespace AlphaMonitor {
         /// </summary>
         public Microsoft.VisualBasic.Collection ObtenerProcesosInstalados() {
             clsLectorEscritorArchivoTexto Archivo;
-            Archivo = new clsLectorEscritorArchivoTexto(Conversions.ToString(RutaArchivoInstalados), true,false,false);
+            Archivo = new clsLectorEscritorArchivoTexto(RutaArchivoInstalados, true,false,false);
             string Registro;
             string[] Datos;
             Microsoft.VisualBasic.Collection P = new Microsoft.VisualBasic.Collection();
             while (!(Archivo.FinArchivo())) {
                 Registro = Archivo.LeerLinea();
-                Datos = Strings.Split(Registro, "----", -1, Microsoft.VisualBasic.CompareMethod.Binary);
+                Datos = Strings.Split(Registro, "----");
                 Proceso Proceso;
                 Proceso = new Proceso(Datos[1]);
                 Proceso.Nombre = Datos[0];
-                P.Add(Proceso, null, null, null);
+                P.Add(Proceso);
             }
             Archivo.CerrarArchivo();
             return P;
@@ -134,12 +130,11 @@ namespace AlphaMonitor {
         /// </summary>
         public void AgregarProcesoInstalado(string Path) {
             clsLectorEscritorArchivoTexto Archivo;
-            Archivo = new clsLectorEscritorArchivoTexto(Conversions.ToString(RutaArchivoInstalados), false,true,false);
+            Archivo = new clsLectorEscritorArchivoTexto(RutaArchivoInstalados, false,true,false);
             string Nombre;
             Microsoft.VisualBasic.MyServices.FileSystemProxy FileIO = My.MyProject.Computer.FileSystem;
-            Nombre = Strings.Replace(FileIO.GetName(Path), FileIO.GetFileInfo(Path).Extension, "", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary);
+            Nombre = Strings.Replace(FileIO.GetName(Path), FileIO.GetFileInfo(Path).Extension, "");
             Archivo.EscribirLinea(Nombre + "----" + Path);
-            FileIO = null;
             Archivo.CerrarArchivo();
         }
 
@@ -148,28 +143,28 @@ namespace AlphaMonitor {
         /// </summary>
         public void BorrarProcesoInstalado(string Path) {
             clsLectorEscritorArchivoTexto Archivo;
-            Archivo = new clsLectorEscritorArchivoTexto(Conversions.ToString(RutaArchivoInstalados), true,false,false);
+            Archivo = new clsLectorEscritorArchivoTexto(RutaArchivoInstalados, true,false,false);
             clsLectorEscritorArchivoTexto Archivo2;
-            Archivo2 = new clsLectorEscritorArchivoTexto(Strings.Replace(Conversions.ToString(RutaArchivoInstalados), ".txt", "2.txt", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary), false,true);
+            Archivo2 = new clsLectorEscritorArchivoTexto(Strings.Replace(RutaArchivoInstalados, ".txt", "2.txt"), false,true);
             string Registro;
             string[] Datos;
             while (!(Archivo.FinArchivo())) {
                 Registro = Archivo.LeerLinea();
-                Datos = Strings.Split(Registro, "----", -1, Microsoft.VisualBasic.CompareMethod.Binary);
+                Datos = Strings.Split(Registro, "----");
                 if ((Operators.CompareString(Datos[1], Path, false) != 0)) {
                     Archivo2.EscribirLinea(Datos[0] + "----" + Datos[1]);
                 }
             }
             Archivo.CerrarArchivo();
             Archivo2.CerrarArchivo();
-            Archivo = new clsLectorEscritorArchivoTexto(Conversions.ToString(RutaArchivoInstalados), false,true,true);
-            Archivo2 = new clsLectorEscritorArchivoTexto(Strings.Replace(Conversions.ToString(RutaArchivoInstalados), ".txt", "2.txt", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary), true,false);
+            Archivo = new clsLectorEscritorArchivoTexto(RutaArchivoInstalados, false,true,true);
+            Archivo2 = new clsLectorEscritorArchivoTexto(Strings.Replace(RutaArchivoInstalados, ".txt", "2.txt"), true,false);
             while (!(Archivo2.FinArchivo())) {
                 Archivo.EscribirLinea(Archivo2.LeerLinea());
             }
             Archivo.CerrarArchivo();
             Archivo2.CerrarArchivo();
-            System.IO.File.Delete(Strings.Replace(Conversions.ToString(RutaArchivoInstalados), ".txt", "2.txt", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary));
+            System.IO.File.Delete(Strings.Replace(RutaArchivoInstalados, ".txt", "2.txt"));
         }
 
         /// <summary>
@@ -177,17 +172,17 @@ namespace AlphaMonitor {
         /// </summary>
         public Microsoft.VisualBasic.Collection ObtenerCarpetasControlar() {
             clsLectorEscritorArchivoTexto Archivo;
-            Archivo = new clsLectorEscritorArchivoTexto(Conversions.ToString(RutaArchivoCarpetas), true,false,false);
+            Archivo = new clsLectorEscritorArchivoTexto(RutaArchivoCarpetas, true,false,false);
             string Registro;
             string[] Datos;
             Microsoft.VisualBasic.Collection C = new Microsoft.VisualBasic.Collection();
             while (!(Archivo.FinArchivo())) {
                 Registro = Archivo.LeerLinea();
-                Datos = Strings.Split(Registro, "----", -1, Microsoft.VisualBasic.CompareMethod.Binary);
+                Datos = Strings.Split(Registro, "----");
                 Carpeta Carpeta;
                 Carpeta = new Carpeta(Datos[1]);
                 Carpeta.Nombre = Datos[0];
-                C.Add(Carpeta, null, null, null);
+                C.Add(Carpeta);
             }
             Archivo.CerrarArchivo();
             return C;
@@ -195,14 +190,13 @@ namespace AlphaMonitor {
 
         public void AgregarCarpetaControlar(string Path) {
             clsLectorEscritorArchivoTexto Archivo;
-            Archivo = new clsLectorEscritorArchivoTexto(Conversions.ToString(RutaArchivoCarpetas), false,true,false);
+            Archivo = new clsLectorEscritorArchivoTexto(RutaArchivoCarpetas, false,true,false);
             string Nombre;
             Microsoft.VisualBasic.MyServices.FileSystemProxy FileIO = My.MyProject.Computer.FileSystem;
             // Folders go through the same extension stripping, so for "C:\datos.v2" the text ".v2"
             // is removed, giving the name "datos".
-            Nombre = Strings.Replace(FileIO.GetName(Path), FileIO.GetFileInfo(Path).Extension, "", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary);
+            Nombre = Strings.Replace(FileIO.GetName(Path), FileIO.GetFileInfo(Path).Extension, "");
             Archivo.EscribirLinea(Nombre + "----" + Path);
-            FileIO = null;
             Archivo.CerrarArchivo();
         }
 
@@ -211,28 +205,28 @@ namespace AlphaMonitor {
         /// </summary>
         public void BorrarCarpetaControlar(string Path) {
             clsLectorEscritorArchivoTexto Archivo;
-            Archivo = new clsLectorEscritorArchivoTexto(Conversions.ToString(RutaArchivoCarpetas), true,false,false);
+            Archivo = new clsLectorEscritorArchivoTexto(RutaArchivoCarpetas, true,false,false);
             clsLectorEscritorArchivoTexto Archivo2;
-            Archivo2 = new clsLectorEscritorArchivoTexto(Strings.Replace(Conversions.ToString(RutaArchivoCarpetas), ".txt", "2.txt", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary), false,true);
+            Archivo2 = new clsLectorEscritorArchivoTexto(Strings.Replace(RutaArchivoCarpetas, ".txt", "2.txt"), false,true);
             string Registro;
             string[] Datos;
             while (!(Archivo.FinArchivo())) {
                 Registro = Archivo.LeerLinea();
-                Datos = Strings.Split(Registro, "----", -1, Microsoft.VisualBasic.CompareMethod.Binary);
+                Datos = Strings.Split(Registro, "----");
                 if ((Operators.CompareString(Datos[1], Path, false) != 0)) {
                     Archivo2.EscribirLinea(Datos[0] + "----" + Datos[1]);
                 }
             }
             Archivo.CerrarArchivo();
             Archivo2.CerrarArchivo();
-            Archivo = new clsLectorEscritorArchivoTexto(Conversions.ToString(RutaArchivoCarpetas), false,true,true);
-            Archivo2 = new clsLectorEscritorArchivoTexto(Strings.Replace(Conversions.ToString(RutaArchivoCarpetas), ".txt", "2.txt", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary), true,false);
+            Archivo = new clsLectorEscritorArchivoTexto(RutaArchivoCarpetas, false,true,true);
+            Archivo2 = new clsLectorEscritorArchivoTexto(Strings.Replace(RutaArchivoCarpetas, ".txt", "2.txt"), true,false);
             while (!(Archivo2.FinArchivo())) {
                 Archivo.EscribirLinea(Archivo2.LeerLinea());
             }
             Archivo.CerrarArchivo();
             Archivo2.CerrarArchivo();
-            System.IO.File.Delete(Strings.Replace(Conversions.ToString(RutaArchivoCarpetas), ".txt", "2.txt", 1, -1, Microsoft.VisualBasic.CompareMethod.Binary));
+            System.IO.File.Delete(Strings.Replace(RutaArchivoCarpetas, ".txt", "2.txt"));
         }
     }
 }
