@@ -1,4 +1,3 @@
-Imports Administrador.Sistema
 Imports System.IO
 Public Class clsLogs
     Private c_Path As String
@@ -35,19 +34,17 @@ Public Class clsLogs
         c_FechasLogs.Clear()
         c_RutasLogs.Clear()
 
-        Dim Sistema As Microsoft.VisualBasic.MyServices.FileSystemProxy
-        Sistema = My.Computer.FileSystem
+        Dim FSys As Microsoft.VisualBasic.MyServices.FileSystemProxy
+        FSys = My.Computer.FileSystem
         Dim ArchivosLog As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
 
-        If Sistema.DirectoryExists(Me.c_Path) Then
-            ArchivosLog = Sistema.GetFiles(Me.c_Path)
+        If FSys.DirectoryExists(Me.c_Path) Then
+            ArchivosLog = FSys.GetFiles(Me.c_Path)
             For x As Integer = 0 To ArchivosLog.Count - 1
                 c_RutasLogs.Add(ArchivosLog(x).ToString)
-                Me.c_FechasLogs.Add(Replace(Sistema.GetName(ArchivosLog(x).ToString), Sistema.GetFileInfo(ArchivosLog(x).ToString).Extension, ""))
+                Me.c_FechasLogs.Add(Replace(FSys.GetName(ArchivosLog(x).ToString), FSys.GetFileInfo(ArchivosLog(x).ToString).Extension, ""))
             Next
         End If
-
-        Sistema = Nothing
 
     End Sub
 

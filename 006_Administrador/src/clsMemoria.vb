@@ -1,4 +1,3 @@
-Imports Administrador.Sistema
 Public Class clsMemoria
     Dim Procesos() As Process
 
@@ -25,8 +24,6 @@ Public Class clsMemoria
 
         Dim PE() As Process
         cant = ProcesosABorrar.Count
-        Dim FSys As Microsoft.VisualBasic.MyServices.FileSystemProxy
-        FSys = My.Computer.FileSystem
 
         For x As Integer = 1 To cant
             PE = Process.GetProcessesByName(ProcesosABorrar(x).NombreEjecutable)
@@ -38,7 +35,6 @@ Public Class clsMemoria
             End If
 
         Next
-        FSys = Nothing
         If frmPrincipal.EstadoServicio = "Iniciado" Then
             Sistema.getInstancia.Servicio.IniciarServicio()
         End If

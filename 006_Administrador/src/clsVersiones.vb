@@ -49,7 +49,6 @@ Public Class clsVersiones
         Else
             MsgBox("El directorio: " & Path & " No existe")
         End If
-        FSys = Nothing
 
     End Sub
 
@@ -65,15 +64,12 @@ Public Class clsVersiones
         For x = 0 To cant - 1
             BuscarArchivosSubCarpetas(Extension, Directorios(x))
         Next
-        FSys = Nothing
 
     End Sub
 
 
     Function ObtenerVersion(ByVal Path As String) As String
         Dim versionInfo As System.Diagnostics.FileVersionInfo
-        Dim FSys As Microsoft.VisualBasic.MyServices.FileSystemProxy
-        FSys = My.Computer.FileSystem
 
         If My.Computer.FileSystem.FileExists(Path) Then
             versionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(Path)

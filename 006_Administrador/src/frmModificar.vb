@@ -83,7 +83,6 @@ Public Class frmModificar
             End If
             txtPath.Focus()
         End If
-        FSO = Nothing
     End Sub
 
     Private Sub Controles_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPath.KeyDown, btnModificar.KeyDown, Me.KeyDown, pictCarpeta.KeyDown

@@ -23,13 +23,12 @@ Public Class frmPrincipal
 
 
             Dim ServicioT As Servicio = New Servicio("AlphaMonitor", "")
-            Dim EstadoServicioT As String = ServicioT.Estado
-            EstadoServicio = EstadoServicioT
+            EstadoServicio = ServicioT.Estado
 
             ' Each state hides the buttons that make no sense from it: Iniciado hides Play,
             ' Pausado hides Pause, Detenido hides Stop and Pause. Any other string leaves all
             ' three visible and the indicator in its designer green.
-            Select Case EstadoServicioT
+            Select Case EstadoServicio
                 Case "Iniciado"
                     pictPlay.Visible = False
                 Case "Pausado"
@@ -79,7 +78,6 @@ Public Class frmPrincipal
             ' the form's closing events.
             Case Keys.Escape : End
             Case Keys.Enter
-                Dim objName As Object = sender.name
                 ' Enter moves focus to the next control like Tab.
                 SendKeys.Send("{TAB}")
             Case Keys.Delete

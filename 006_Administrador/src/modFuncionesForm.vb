@@ -8,8 +8,6 @@ Module modFuncionesForm
     Public Sub ActualizarGrillaProcesosControlar()
         Dim Item As Integer
         Dim Lista As Collection
-        Dim fso As Microsoft.VisualBasic.MyServices.FileSystemProxy
-        fso = My.Computer.FileSystem
 
         frmPrincipal.dtaGridExe.Rows.Clear()
         Lista = Sistema.getInstancia().ObtenerProcesosAControlar()
@@ -27,7 +25,6 @@ Module modFuncionesForm
                 End If
             Next
         End If
-        fso = Nothing
     End Sub
     Public Sub ActualizarGrillaSistemas()
         Dim Item As Integer
@@ -134,7 +131,6 @@ Module modFuncionesForm
                 End If
             End If
         Next
-        FSO = Nothing
 
         ' This must run after the colours above are set, since it reads them.
         Call ActualizarInformeEstadoSeleccionado()
