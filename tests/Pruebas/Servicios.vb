@@ -21,8 +21,9 @@ Public Class Servicios
     End Function
 
     Private Sub ComprobarPasada(ByVal Registro As String, ByVal PidE As Integer)
+        ' The first pass comes 10 s after the start; its log line is awaited, not its programs alone.
+        Assert.True(Esperar(Function() Leer(Registro).Contains("El archivo " & Carpeta & "/falta no existe"), 25), Leer(Registro))
         Assert.True(Esperar(Function() Corre("serv_a") And Corre("serv_b"), 25), Leer(Registro))
-        Assert.Contains("El archivo " & Carpeta & "/falta no existe", Leer(Registro))
         Assert.False(Corre("serv_c") Or Corre("serv_d"))
         Assert.Equal(PidE, Process.GetProcessesByName("serv_e")(0).Id)
     End Sub
