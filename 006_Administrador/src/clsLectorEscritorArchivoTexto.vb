@@ -97,7 +97,6 @@ Public Class clsLectorEscritorArchivoTexto
 
 
     Function LeerTodo() As String
-        Dim buffer As String = ""
         Return Me.Lector.ReadToEnd
     End Function
 

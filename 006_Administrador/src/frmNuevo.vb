@@ -38,16 +38,16 @@ Public Class frmNuevo
                 Sistema.getInstancia().AgregarProcesoControlar(txtPath.Text)
                 ActualizarGrillaProcesosControlar()
             ElseIf Tipo = "CondicionesEjecucion" Then
-                Dim c_tipoc As String
+                Dim TipoControl As String
                 If rdioEjecutar.Checked Then
-                    c_tipoc = "Ejecutar"
+                    TipoControl = "Ejecutar"
                 Else
-                    c_tipoc = "Verificar"
+                    TipoControl = "Verificar"
                 End If
                 ' The condition is tied to whatever route is currently shown in the lblRuta label
                 ' on the frmCondicionesEjecucion form, not to anything chosen in this dialog.
                 If CondicionAnterior <> "" Then Sistema.getInstancia.BorrarCondicionEjecucion(frmCondicionesEjecucion.lblRuta.Text, CondicionAnterior)
-                Sistema.getInstancia.AgregarCondicionEjecucion(frmCondicionesEjecucion.lblRuta.Text, txtPath.Text, c_tipoc)
+                Sistema.getInstancia.AgregarCondicionEjecucion(frmCondicionesEjecucion.lblRuta.Text, txtPath.Text, TipoControl)
                 ActualizarGrillaCondicionesEjecucion()
             End If
         End If
