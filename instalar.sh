@@ -1,7 +1,7 @@
 #!/bin/sh
 # Stands in for the Windows installer's copy: under Mono, Program Files is "", so the code looks for
 # Configuracion.xml in "/Alpha 2000/AlphaMonitor" and for EjecucionProceso.exe in /Velvanor/AlphaMonitor.
-# Run after `dotnet build AlphaMonitor.sln`. An existing Configuracion.xml is kept.
+# Run after `dotnet build AlphaMonitor.slnx`. An existing Configuracion.xml is kept.
 set -e
 cd "$(dirname "$0")"
 mkdir -p "/Alpha 2000/AlphaMonitor" /Velvanor/AlphaMonitor
